@@ -1,0 +1,51 @@
+Partial Class F_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlSW As Panel
+    Friend WithEvents gbxCtrl As GroupBox
+    Friend WithEvents btnConfigSetting As Button
+    Friend WithEvents btnMinimize As Button
+    Friend WithEvents btnAlarmConfig As Button
+    Friend WithEvents btnClose As Button
+    Friend WithEvents gbxMain As GroupBox
+    Friend WithEvents lblDisplayTime As Label
+    Friend WithEvents rdoPause As RadioButton
+    Friend WithEvents lblDisplayMsec As Label
+    Friend WithEvents rdoLap As RadioButton
+    Friend WithEvents txtComment As TextBox
+    Friend WithEvents btnLapPause As Button
+    Friend WithEvents btnStartStop As Button
+    Friend WithEvents pnlCD As Panel
+    Friend WithEvents pnlPauseMode As Panel
+    Friend WithEvents bwtSW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents btnReset As Button
+    Friend WithEvents cbxHiPrecision As CheckBox
+    Friend WithEvents lbxLapList As ListBox
+    Friend WithEvents btnOutputLap As Button
+    Friend WithEvents lblAvgStk As Label
+    Friend WithEvents lblLapAvgStk As Label
+    Friend WithEvents gbxLap As GroupBox
+    Friend WithEvents gbxConfig As GroupBox
+    Friend WithEvents cbxAutoRestart As CheckBox
+    Friend WithEvents ttpMain As ToolTip
+    Friend WithEvents cbxUseAlarm As CheckBox
+    Friend WithEvents gbxSound As GroupBox
+    Friend WithEvents cbxQuickStart As CheckBox
+    Friend WithEvents btnAlarmSelect As Button
+    Friend WithEvents txtSoundFile As TextBox
+    Friend WithEvents lbxSysAlarm As ListBox
+    Friend WithEvents cbxUseAutoRepeat As CheckBox
+    Friend WithEvents ofdMain As OpenFileDialog
+    Friend WithEvents cbxUseVoice As CheckBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents btnSave As Button
+    Friend WithEvents btnTestPlay As Button
+    Friend WithEvents btnStopPlay As Button
+    Friend WithEvents btnSaveLap As Button
+    Friend WithEvents btnSaveSound As Button
+    Friend WithEvents cmbVoiceName As ComboBox
+    Friend WithEvents btnDropMe As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents nudInterval As NumericUpDown
+End Class

@@ -1,0 +1,53 @@
+Partial Class F_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblTitle1 As Label
+    Friend WithEvents lblVer As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents lblTitle2 As Label
+    Friend WithEvents ntfMain As NotifyIcon
+    Friend WithEvents cmsTray As ContextMenuStrip
+    Friend WithEvents ttmCMVisible As ToolStripMenuItem
+    Friend WithEvents ttmVSelf As ToolStripMenuItem
+    Friend WithEvents ttmVTimer As ToolStripMenuItem
+    Friend WithEvents ttmVAll As ToolStripMenuItem
+    Friend WithEvents ttmCMUnVisible As ToolStripMenuItem
+    Friend WithEvents ttmUVSelf As ToolStripMenuItem
+    Friend WithEvents ttmUVAll As ToolStripMenuItem
+    Friend WithEvents ttmCMExit As ToolStripMenuItem
+    Friend WithEvents gbxViewCtrl As GroupBox
+    Friend WithEvents btnUpKey As Button
+    Friend WithEvents btnDownKey As Button
+    Friend WithEvents btnLeftKey As Button
+    Friend WithEvents btnRightKey As Button
+    Friend WithEvents ttpMain As ToolTip
+    Friend WithEvents cbxLinkSmall As CheckBox
+    Friend WithEvents btnSmall As Button
+    Friend WithEvents ttmUVTimer As ToolStripMenuItem
+    Friend WithEvents gbxTimerCtrl As GroupBox
+    Friend WithEvents btnStartTimer As Button
+    Friend WithEvents btnWakeup As Button
+    Friend WithEvents btnNewTimer As Button
+    Friend WithEvents gbxWakeTimer As GroupBox
+    Friend WithEvents rdoWakeRunning As RadioButton
+    Friend WithEvents rdoWakeAll As RadioButton
+    Friend WithEvents gbxOperationTimer As GroupBox
+    Friend WithEvents rdoNotRun As RadioButton
+    Friend WithEvents rdoSTSPAll As RadioButton
+    Friend WithEvents btnCloseTimer As Button
+    Friend WithEvents btnDeleteTimer As Button
+    Friend WithEvents cbxNewCD As CheckBox
+    Friend WithEvents tabMenu As TabControl
+    Friend WithEvents tabList As TabPage
+    Friend WithEvents tabLink As TabPage
+    Friend WithEvents dgvList As DataGridView
+    Friend WithEvents tabConfig As TabPage
+    Friend WithEvents tabLisence As TabPage
+    Friend WithEvents btnClose As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents btnCheckReset As Button
+    Friend WithEvents lblActCnt As Label
+    Friend WithEvents lblRegCnt As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label2 As Label
+End Class
