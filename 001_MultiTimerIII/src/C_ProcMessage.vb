@@ -432,9 +432,9 @@ Public Class C_ProcMessage
                         Select Case sts
                             ' When isAll is False, rows in these three statuses are skipped and
                             ' only the other statuses are collected.
-                            Case CStatus.StatusValue.STOPPING,
-                                 CStatus.StatusValue.COUNTING_DOWN,
-                                 CStatus.StatusValue.COUNTING_UP
+                            Case CStatus.StatusValue.RUN,
+                                 CStatus.StatusValue.LAP,
+                                 CStatus.StatusValue.WAIT
                             Case Else
                                 Dim tli = New ThreadListItem
                                 tli.pinf.id = h

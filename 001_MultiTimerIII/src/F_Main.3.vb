@@ -313,7 +313,7 @@ Partial Public Class F_Main
             Select Case _Status.RunningStatus
                 Case CStatus.StatusValue.IDLE
                     btnStartStop.BackgroundImage = My.Resources.start
-                Case CStatus.StatusValue.RUN, CStatus.StatusValue.PAUSE
+                Case CStatus.StatusValue.RUN, CStatus.StatusValue.WAIT
                     btnStartStop.BackgroundImage = My.Resources.stopR
                     btnLapPause.BackgroundImage = My.Resources.pause_on
                 Case Else
@@ -733,12 +733,12 @@ Partial Public Class F_Main
             ' the terminating null.
             Dim anlen As Integer = Encoding.Default.GetBytes(Message).Length
 
-            Dim data As New C_ProcMessageOld.COPYDATASTRUCT
+            Dim data As New C_ProcMessage.COPYDATASTRUCT
             data.dwData = 0
             data.lpData = Message
             data.cbData = anlen + 1
 
-            C_ProcMessageOld.SendMessage(hWnd, C_ProcMessageOld.WM_COPYDATA, 0, data)
+            C_ProcMessage.SendMessage(hWnd, C_ProcMessage.WM_COPYDATA, 0, data)
         Catch ex As Exception
             Throw ex
         End Try

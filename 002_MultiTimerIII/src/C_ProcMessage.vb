@@ -470,12 +470,12 @@ Public Class C_ProcMessage
                             lst.Add(tli)
                         End If
                     Else
-                        ' Timers that are ready to run, stopped or timed up are left out, so only
+                        ' Timers that are running, lapping or paused are left out, so only
                         ' timers in other states receive the command.
                         Dim sts As CStatus.StatusValue = cst.GetDbsts2InnerSts(CType(r.Cells(7).Value, Integer))
-                        If sts <> CStatus.StatusValue.Rdy4run AndAlso
-                            sts <> CStatus.StatusValue.Process_stopped AndAlso
-                            sts <> CStatus.StatusValue.Time_up Then
+                        If sts <> CStatus.StatusValue.RUN AndAlso
+                            sts <> CStatus.StatusValue.LAP AndAlso
+                            sts <> CStatus.StatusValue.WAIT Then
                             Dim tli As New C_ProcMessage.ThreadListItem
                             tli.pinf.id = hWnd
                             tli.pinf.Name = "MT-III_" + C_ValueConverter.Null2Int0(r.Cells(1).Value).ToString("000")

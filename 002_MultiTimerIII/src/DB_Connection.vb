@@ -379,3 +379,10 @@ Class DB_Connection
     End Property
 
 End Class
+
+''' <summary>
+''' The DB_Data folder beside the executable, where MT_DB_Data keeps its files.
+''' </summary>
+Public Module ConstMT
+    Public ReadOnly MT_DB_PATH As String = Application.StartupPath & "\DB_Data"
+End Module

@@ -173,11 +173,11 @@ Partial Public Class F_Main
                         End If
                     End If
                 Else
-                    ' For the other choice, only timers whose stored status maps to READY, RUNNING
-                    ' or STOPPED are woken.
+                    ' For the other choice, only timers whose stored status maps to RUN, LAP or
+                    ' WAIT are woken.
                     Dim t_state As CStatus.StatusValue = t_cstsmanager.GetDbsts2InnerSts(c_timer.StatusId)
                     Select Case t_state
-                        Case CStatus.StatusValue.READY, CStatus.StatusValue.RUNNING, CStatus.StatusValue.STOPPED
+                        Case CStatus.StatusValue.RUN, CStatus.StatusValue.LAP, CStatus.StatusValue.WAIT
                             C_ProcMessage.WakeUp(c_timer, "")
                     End Select
                 End If
@@ -273,7 +273,7 @@ Partial Public Class F_Main
                         Select Case t_state
                             ' These three states are skipped, so only timers outside them get the
                             ' delete message.
-                            Case CStatus.StatusValue.READY, CStatus.StatusValue.RUNNING, CStatus.StatusValue.STOPPED
+                            Case CStatus.StatusValue.RUN, CStatus.StatusValue.LAP, CStatus.StatusValue.WAIT
                             Case Else
                                 C_ProcMessage.Delete(c_timer)
                         End Select
@@ -343,7 +343,7 @@ Partial Public Class F_Main
                 ' The tile size comes from row 0 alone, so every timer is assumed to share that
                 ' size. A value of 234 means the standard 234x139 tile, and anything else means
                 ' the 191x88 small tile.
-                If Null2Int0(dgvList.Rows(0).Cells(18).Value) = 234 Then
+                If C_ValueConverter.Null2Int0(dgvList.Rows(0).Cells(18).Value) = 234 Then
                     t_TimerWidth = 234 '標準値
                     t_TimerHeight = 139 '標準値
                 Else
@@ -372,7 +372,7 @@ Partial Public Class F_Main
             For Each r As DataGridViewRow In dgvList.Rows
                 ' The slot advances only when the move succeeds, so timers that could not be moved
                 ' leave no gap.
-                If C_ProcMessage.MoveLocation(Null2Int0(r.Cells(1).Value), newX, newY) Then
+                If C_ProcMessage.MoveLocation(C_ValueConverter.Null2Int0(r.Cells(1).Value), newX, newY) Then
                     Select Case _ProcDispLocationMode
                         Case PDLM.LEFT
                             ' Columns fill top to bottom, then wrap one column right. With a 1040
@@ -449,7 +449,7 @@ Partial Public Class F_Main
                 Dim t_id As Integer
                 ' Column 1 is passed here and to MoveLocation, while C_Timer is built from column
                 ' 0.
-                t_id = Null2Int0(r.Cells(1).Value)
+                t_id = C_ValueConverter.Null2Int0(r.Cells(1).Value)
                 C_ProcMessage.ChangeView(t_id)
             Next
         Catch ex As Exception
@@ -679,8 +679,8 @@ Partial Public Class F_Main
     Private Sub dgvList_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvList.CellMouseClick
         Try
             If e.ColumnIndex = 29 Then
-                dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (Null2Bool(dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value))
-                If Null2Bool(dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
+                dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (C_ValueConverter.Null2Bool(dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value))
+                If C_ValueConverter.Null2Bool(dgvList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
                     ' _ChekCount only stays in step with the grid while checks change through this
                     ' handler or btnCheckReset. A header click has RowIndex -1, throws and is
                     ' ignored.
