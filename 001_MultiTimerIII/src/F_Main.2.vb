@@ -390,7 +390,7 @@ Partial Public Class F_Main
                         If _lapman.LapLogList.Count > 0 Then
                             Dim dt As TimeSpan
                             If cbxHiPrecision.Checked = True Then
-                                dt = _SW.Elapsed.Subtract(_lapman.LapTimeSpan)
+                                dt = _wts.Subtract(_lapman.LapTimeSpan)
 
                             ElseIf rdoLap.Checked = True Then
                                 dt = _lapman.GetNowLapTime(_wdt)

@@ -349,6 +349,7 @@ Partial Public Class F_Main
             ' written back to the database at once.
             If _Timer.DisplayText = "" Then
                 txtComment.Text = "タイマ" & _Timer.Id.ToString()
+                _Timer.DisplayText = txtComment.Text
                 _dbm.UpdateTimerComment(_Timer)
             Else
                 txtComment.Text = _Timer.DisplayText

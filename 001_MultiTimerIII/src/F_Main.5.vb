@@ -649,6 +649,7 @@ Partial Public Class F_Main
             ' The handler can fire before _Timer is assigned. Each text change writes the comment
             ' to the database.
             If Not _Timer Is Nothing Then
+                _Timer.DisplayText = txtComment.Text.Trim
                 _dbm.UpdateTimerComment(_Timer)
             End If
 

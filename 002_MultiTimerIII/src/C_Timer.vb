@@ -611,7 +611,7 @@ Public Class C_Timer
             c.pLinkAplId = pLinkAplId
             c.pIs543 = pIs543
 
-            pDbm.UpdateTimer(c)
+            toDbm.UpdateTimer(c)
 
             Return c
 
