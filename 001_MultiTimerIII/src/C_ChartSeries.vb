@@ -52,6 +52,20 @@ Public Class C_ChartSeries
             pChartSeriesList.Add(value)
         End Set
     End Property
+    ''' <summary>
+    ''' As above, drawn as typ and named nm so that the chart finds it by its column.
+    ''' </summary>
+    Public Property ChartSeriesHotTime(nm As String, regend As String, typ As SeriesChartType) As Series
+        Get
+            SetBase(nm, regend)
+            pChartSeriesWK.Name = nm
+            pChartSeriesWK.ChartType = typ
+            Return pChartSeriesWK
+        End Get
+        Set(ByVal value As Series)
+            pChartSeriesList.Add(value)
+        End Set
+    End Property
     Public Property ChartSeriesAvg(nm As String) As Series
         Get
             SetAvg(nm)
@@ -61,9 +75,31 @@ Public Class C_ChartSeries
             pChartSeriesAvg = value
         End Set
     End Property
+    Public Property ChartSeriesAvg(nm As String, typ As SeriesChartType) As Series
+        Get
+            SetAvg(nm)
+            pChartSeriesAvg.Name = nm
+            pChartSeriesAvg.ChartType = typ
+            Return pChartSeriesAvg
+        End Get
+        Set(ByVal value As Series)
+            pChartSeriesAvg = value
+        End Set
+    End Property
     Public Property ChartSeriesAvgAll(nm As String) As Series
         Get
             SetAvgAll(nm)
+            Return pChartSeriesAvgAll
+        End Get
+        Set(ByVal value As Series)
+            pChartSeriesAvgAll = value
+        End Set
+    End Property
+    Public Property ChartSeriesAvgAll(nm As String, typ As SeriesChartType) As Series
+        Get
+            SetAvgAll(nm)
+            pChartSeriesAvgAll.Name = nm
+            pChartSeriesAvgAll.ChartType = typ
             Return pChartSeriesAvgAll
         End Get
         Set(ByVal value As Series)

@@ -101,6 +101,8 @@ Friend Module MCommon
     Public LICENSED_COLOR As Color = Color.LightSkyBlue
     Public NOLICENSE_COLOR As Color = Color.Pink
 
+    Public GCOLOR() As Color = {Color.Blue, Color.Red, Color.Green, Color.MidnightBlue, Color.Violet, Color.SeaGreen, Color.MediumSlateBlue, Color.Crimson, Color.LimeGreen}
+
     ''' <summary>
     ''' TimeSpanを所定の形式の時間文字列に変換する
     ''' </summary>

@@ -315,9 +315,9 @@ Partial Public Class F_ViewLap
                             Dim L As CLapGrpList = CType(clxLapGrpNo.CheckedItems.Item(Ci - 1), CLapGrpList)
                             ' The legend text is the part of DispTitle before its first space.
                             chtLap.Series.Add(_ChartP.ChartSeriesHotTime(wField, L.DispTitle.Split(" "c)(0), ChartType))
-                            ' Colours cycle through the 10 entries of GCOLOR. For example, the
-                            ' 11th group gets the same colour as the 1st.
-                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod 10))
+                            ' Colours cycle through the entries of GCOLOR. For example, with nine
+                            ' colours the 10th group gets the same colour as the 1st.
+                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod GCOLOR.Length))
                         End If
                     Else
                         If Ci = _dbmc.CompareTable.Columns.Count - 1 Then
@@ -325,7 +325,7 @@ Partial Public Class F_ViewLap
                         Else
                             Dim L As CLapGrpList = CType(clxLapGrpNo.CheckedItems.Item(Ci - 1), CLapGrpList)
                             chtLap.Series.Add(_ChartP.ChartSeriesHotTime(wField, L.DispTitle.Split(" "c)(0), ChartType))
-                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod 10))
+                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod GCOLOR.Length))
                         End If
                     End If
 
@@ -338,14 +338,14 @@ Partial Public Class F_ViewLap
                         Else
                             Dim L As CLapGrpList = CType(clxLapGrpNo.CheckedItems.Item(Ci - 1), CLapGrpList)
                             chtLap.Series.Add(_ChartP.ChartSeriesHotTime(wField, L.DispTitle.Split(" "c)(0), ChartType))
-                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod 10))
+                            chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod GCOLOR.Length))
                         End If
 
                     Else
 
                         Dim L As CLapGrpList = CType(clxLapGrpNo.CheckedItems.Item(Ci - 1), CLapGrpList)
                         chtLap.Series.Add(_ChartP.ChartSeriesHotTime(wField, L.DispTitle.Split(" "c)(0), ChartType))
-                        chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod 10))
+                        chtLap.Series(wField).BorderColor = MCommon.GCOLOR(((Ci - 1) Mod GCOLOR.Length))
                     End If
                 End If
                 chtLap.Series(wField).XValueMember = _dbmc.CompareTable.Columns(0).ColumnName.ToString
