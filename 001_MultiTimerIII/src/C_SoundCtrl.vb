@@ -60,7 +60,7 @@ Public Class C_SoundCtrl
     End Function
 
     ''' <param name="rate">音声のレート ０（デフォルト）が標準 -10から10の値をとる</param>
-    Public Function PlayVoice(word As String, isar As Boolean, Optional rate As Integer = 0) As Boolean
+    Public Function PlayVoice(word As String, Optional isar As Boolean = False, Optional rate As Integer = 0) As Boolean
         Try
             ' The rate applies only to this message; the previous rate is put back after Say
             ' returns.

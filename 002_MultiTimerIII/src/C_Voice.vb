@@ -15,6 +15,15 @@ Public Class C_Voice
         End Set
     End Property
 
+    Public Property Rate As Integer
+        Get
+            Return _SpeachSyn.Rate
+        End Get
+        Set(value As Integer)
+            _SpeachSyn.Rate = value
+        End Set
+    End Property
+
     Private pVoiceNameCombboBox As ComboBox
     ReadOnly Property VoiceNameComboBox As ComboBox
         Get
