@@ -379,7 +379,8 @@ Public Class TcDbClass
     ''' <remarks></remarks>
     Public Function DoSelectData(query As String,
                                Optional type As FILETYPE = FILETYPE.MDF,
-                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL) As Boolean
+                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL,
+                               Optional prms() As Object = Nothing) As Boolean
 
         ' Disposing the previous DataSet also reaches any reference a caller kept from SelectData
         ' or WorkDataSet, so copy what is needed before the next query.
@@ -435,6 +436,7 @@ Public Class TcDbClass
 
                 Case FILETYPE.SL3 'sl3
                     Dim cmd3 As New SQLiteCommand(query, _connectionLite)
+                    AddParamsSL3(cmd3, prms)
                     If _connectionLite.State <> ConnectionState.Open Then
                         _connectionLite.Open()
                     End If
@@ -480,7 +482,8 @@ Public Class TcDbClass
     ''' </summary>
     Public Function SelectData(query As String,
                                Optional type As FILETYPE = FILETYPE.MDF,
-                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL) As DataSet
+                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL,
+                               Optional prms() As Object = Nothing) As DataSet
 
         If _ds IsNot Nothing Then
             _ds.Dispose()
@@ -525,6 +528,7 @@ Public Class TcDbClass
 
                 Case FILETYPE.SL3 'sl3
                     Dim cmd3 As New SQLiteCommand(query, _connectionLite)
+                    AddParamsSL3(cmd3, prms)
                     ' The SQLite connection is not opened here, so Fill opens and closes it, and
                     ' no pending transaction is attached to the command.
                     _dataAdapterLite.SelectCommand = cmd3
@@ -689,7 +693,8 @@ Public Class TcDbClass
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function UpdateData(query As String,
-                               Optional type As FILETYPE = FILETYPE.MDF) As Integer
+                               Optional type As FILETYPE = FILETYPE.MDF,
+                               Optional prms() As Object = Nothing) As Integer
         Try
             'DataViewが未使用なら処理が早い
             '実運用を再考  2015 1120
@@ -740,6 +745,7 @@ Public Class TcDbClass
 
                 Case FILETYPE.SL3 'sl3
                     Dim cmd3 As New SQLiteCommand(query, _connectionLite)
+                    AddParamsSL3(cmd3, prms)
                     _connectionLite.Open()
                     'トランザクションを開始する
                     Me._TrnsactionLite = _connectionLite.BeginTransaction()
@@ -863,7 +869,7 @@ Public Class TcDbClass
     ''' <param name="sql"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function UpdateDataSL3(sql As String) As Integer
+    Public Function UpdateDataSL3(sql As String, Optional prms() As Object = Nothing) As Integer
         ' Runs sql inside the transaction from BeginTransactionSL3 without committing. On failure
         ' the transaction is rolled back and the connection closed, so later statements of the
         ' same batch cannot succeed until BeginTransactionSL3 runs again. -1 marks the failure.
@@ -871,7 +877,9 @@ Public Class TcDbClass
 
         Try
             'データベースを操作
-            w = New SQLiteCommand(sql, _connectionLite, _TrnsactionLite).ExecuteNonQuery()
+            Dim cmd As New SQLiteCommand(sql, _connectionLite, _TrnsactionLite)
+            AddParamsSL3(cmd, prms)
+            w = cmd.ExecuteNonQuery()
         Catch ex As Exception
             'エラーの場合はロールバック
             w = -1
@@ -889,6 +897,23 @@ Public Class TcDbClass
 
         Return w
     End Function
+    ''' <summary>
+    ''' True while a BeginTransactionSL3 transaction is pending on the open connection.
+    ''' </summary>
+    Public ReadOnly Property IsTransactionSL3() As Boolean
+        Get
+            Return _TrnsactionLite IsNot Nothing AndAlso _connectionLite IsNot Nothing AndAlso _connectionLite.State = ConnectionState.Open
+        End Get
+    End Property
+    ''' <summary>
+    ''' Values bound in order to @p0, @p1, ... of the SQL text.
+    ''' </summary>
+    Private Shared Sub AddParamsSL3(cmd As SQLiteCommand, prms() As Object)
+        If prms Is Nothing Then Return
+        For i As Integer = 0 To prms.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i.ToString, prms(i))
+        Next
+    End Sub
     ''' <summary>
     ''' モードトランックはTRUEに
     ''' </summary>
