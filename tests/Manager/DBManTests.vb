@@ -1,14 +1,5 @@
 Public Class DBManTests
 
-    ' A fresh working folder laid out like out/: Data/ and the link Data\PmtIII_001.sl3 -> Data/PmtIII_001.sl3
-    Private Shared Function FreshDb() As C_DBMan
-        Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "Data"))
-        Process.Start(New ProcessStartInfo("ln", "-s Data/PmtIII_001.sl3 ""Data\PmtIII_001.sl3""") With {.WorkingDirectory = dir, .UseShellExecute = False}).WaitForExit()
-        Directory.SetCurrentDirectory(dir)
-        Return New C_DBMan
-    End Function
-
     <Fact>
     Public Sub TimerIsAddedReadUpdatedAndDeletedWithItsLaps()
         Dim dbm = FreshDb()

@@ -2,11 +2,7 @@ Public Class DBManTests
 
     <Fact>
     Public Sub ResumeReadsTheLapsOfTheLastGroup()
-        Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "Data"))
-        Process.Start(New ProcessStartInfo("ln", "-s Data/PmtIII_001.sl3 ""Data\PmtIII_001.sl3""") With {.WorkingDirectory = dir, .UseShellExecute = False}).WaitForExit()
-        Directory.SetCurrentDirectory(dir)
-        Dim dbm As New C_DBMan
+        Dim dbm = FreshDb()
         Dim t As New C_Timer(dbm, New Point(), 60)
         Dim lap As New C_LAPManage
         lap.AddLap(TimeSpan.FromSeconds(1), "first")
