@@ -510,7 +510,7 @@ Partial Public Class F_Main
                 ' checked. Timers are closed only after the user confirms with OK.
                 rdoSTSPAll.Checked = True
                 btnCloseTimer.PerformClick()
-                File.Copy(Path.Combine(Application.StartupPath, "Data\PmtIII_001.sl3"),
+                File.Copy("Data\PmtIII_001.sl3",
                           txtBackUpFolder.Text.Trim & "\" & "BK" & TimeStamp & "_PmtIII_001.sl3",
                           True)
                 ' The success message and list refresh depend on finding the file at the exact
