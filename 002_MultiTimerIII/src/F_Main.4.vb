@@ -493,7 +493,7 @@ Partial Public Class F_Main
         lblBarRight.Visible = False
     End Sub
 
-    Private Sub tbmExit_Click(sender As Object, e As EventArgs)
+    Private Sub tbmExit_Click(sender As Object, e As EventArgs) Handles ttmCMExit.Click
         Me.Close()
     End Sub
 

@@ -252,14 +252,15 @@ Public Class ManagerJobTests
     End Sub
 
     <Fact>
-    Public Sub TrayMenuHidesAndShowsTheManager()
+    Public Sub TrayMenuHidesShowsAndClosesTheManager()
         FreshDb()
         Dim f = Manager()
         GetPrivate(f, "ttmUVAll").PerformClick()
         Assert.False(f.Visible)
         GetPrivate(f, "ttmVAll").PerformClick()
         Assert.True(f.Visible)
-        f.Close()
+        GetPrivate(f, "ttmCMExit").PerformClick()
+        Assert.True(f.IsDisposed)
     End Sub
 
     <Fact>
