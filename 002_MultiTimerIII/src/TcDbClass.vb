@@ -482,8 +482,7 @@ Public Class TcDbClass
     ''' </summary>
     Public Function SelectData(query As String,
                                Optional type As FILETYPE = FILETYPE.MDF,
-                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL,
-                               Optional prms() As Object = Nothing) As DataSet
+                               Optional trnType As TRN_TYPE = TRN_TYPE.NORMAL) As DataSet
 
         If _ds IsNot Nothing Then
             _ds.Dispose()
@@ -528,7 +527,6 @@ Public Class TcDbClass
 
                 Case FILETYPE.SL3 'sl3
                     Dim cmd3 As New SQLiteCommand(query, _connectionLite)
-                    AddParamsSL3(cmd3, prms)
                     ' The SQLite connection is not opened here, so Fill opens and closes it, and
                     ' no pending transaction is attached to the command.
                     _dataAdapterLite.SelectCommand = cmd3
