@@ -564,6 +564,7 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub ttmVTimer_Click(sender As Object, e As EventArgs) Handles ttmVTimer.Click
+        btnBig_Click(sender, e)
     End Sub
 
     Private Sub ttmVAll_Click(sender As Object, e As EventArgs) Handles ttmVAll.Click
@@ -578,6 +579,7 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub ttmUVTimer_Click(sender As Object, e As EventArgs) Handles ttmUVTimer.Click
+        btnSmall_Click(sender, e)
     End Sub
 
     Private Sub ttmUVAll_Click(sender As Object, e As EventArgs) Handles ttmUVAll.Click

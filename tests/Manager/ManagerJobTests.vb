@@ -251,16 +251,35 @@ Public Class ManagerJobTests
         End Try
     End Sub
 
+    ''' <summary>A window titled as an open timer that keeps the commands it is sent.</summary>
+    Private Class TimerWindow
+        Inherits Form
+        Public Got As New List(Of String)
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg = C_ProcMessage.WM_COPYDATA Then Got.Add(CType(m.GetLParam(GetType(C_ProcMessage.COPYDATASTRUCT)), C_ProcMessage.COPYDATASTRUCT).lpData)
+            MyBase.WndProc(m)
+        End Sub
+    End Class
+
     <Fact>
-    Public Sub TrayMenuHidesShowsAndClosesTheManager()
-        FreshDb()
+    Public Sub TrayMenuHidesShowsAndClosesTheManagerAndTheTimers()
+        Dim dbm = FreshDb()
+        Dim w As New TimerWindow With {.Text = C_ProcMessage.MakeName(New C_Timer(dbm, New Point()).ProcId)}
+        w.Show()
         Dim f = Manager()
         GetPrivate(f, "ttmUVAll").PerformClick()
         Assert.False(f.Visible)
+        Assert.True(WaitFor(Function() w.Got.Contains("SMALL")))
+        ' the timers alone, while the manager is hidden
+        GetPrivate(f, "ttmVTimer").PerformClick()
+        Assert.True(WaitFor(Function() w.Got.Contains("BIG")))
+        Assert.False(f.Visible)
         GetPrivate(f, "ttmVAll").PerformClick()
         Assert.True(f.Visible)
+        Assert.True(WaitFor(Function() w.Got.Count = 3))
         GetPrivate(f, "ttmCMExit").PerformClick()
         Assert.True(f.IsDisposed)
+        w.Close()
     End Sub
 
     <Fact>
