@@ -42,6 +42,16 @@ Public Class C_SoundCtrl
         End Set
     End Property
 
+    Public WriteOnly Property VoiceName As String
+        Set(value As String)
+            ' A voice that is not installed leaves the synthesizer's default voice.
+            Try
+                _Voice.VoiceName = value
+            Catch ex As Exception
+            End Try
+        End Set
+    End Property
+
     Public Sub New()
         _AudioUtil = New C_AudioTool()
         _Voice = New C_Voice()

@@ -147,6 +147,7 @@ Partial Public Class F_Main
             End If
 
             _soundCtrl.AudioPath = _Timer.AlarmPath
+            _soundCtrl.VoiceName = _Timer.VoiceName
             ' Audio is preloaded only for a file alarm; with voice enabled or an empty path
             ' nothing is loaded.
             If _Timer.IsAlarm = True AndAlso _Timer.AlarmPath <> "" AndAlso _Timer.IsVoice = False Then
@@ -229,7 +230,7 @@ Partial Public Class F_Main
                             Else
                                 ' If a paused or lapped run has no stored laps, the timer is reset
                                 ' and the worker is not started.
-                                btnReset.PerformClick()
+                                ResetTimer(True)
 
                                 Return
                             End If

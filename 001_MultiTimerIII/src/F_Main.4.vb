@@ -411,6 +411,7 @@ Partial Public Class F_Main
             Else
                 _Timer.VoiceName = ""
             End If
+            _soundCtrl.VoiceName = _Timer.VoiceName
 
             ' The interval is floored, so 2.7 is saved as 2.
             _Timer.AlarmInterval = CType(Math.Floor(nudInterval.Value), Int32)
@@ -686,8 +687,9 @@ Partial Public Class F_Main
                     _Timer.IsPause = rdoPause.Checked
                 ElseIf cbxHiPrecision.Checked Then
 
-                    ' High-precision mode saves a zeroed start and count, so nothing is resumed
-                    ' from it.
+                    ' High-precision mode saves a zeroed start and count and an idle status, so
+                    ' nothing is resumed from it.
+                    _Timer.StatusId = _Status.GetInnerStatus2DB(CStatus.StatusValue.IDLE)
                     _Timer.StartTime = New DateTime(0)
                     _Timer.CountValue = 0
                     _Timer.IsPause = False

@@ -401,9 +401,10 @@ Partial Public Class F_Main
             _soundCtrl543.AudioPath = _soundCtrl.AudioPath
             _soundCtrl543.LoadAudio()
             _soundCtrl543.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE
+            _soundCtrl543.VoiceName = _Timer.VoiceName
 
             Dim ic As Integer = 0
-            ' The argument is the number of seconds left. s5 drops by one every 50 passes of the
+            ' The argument is the number of seconds left. s5 drops by one every 100 passes of the
             ' 10 ms sleep, and it is reported only once it is 5 or less. For example, an argument
             ' of 7 stays silent for two steps, then reports 5, 4, 3, 2, 1 and ends at 0.
             Dim s5 As Double = CDbl(e.Argument)
@@ -419,7 +420,7 @@ Partial Public Class F_Main
                 Else
                     If bwt543.CancellationPending Then Exit Do
                     If ic <= 0 Then
-                        ic = 50
+                        ic = 100
                         If s5 <= 5 Then
                             bwt543.ReportProgress(10, s5)
                         End If

@@ -63,15 +63,15 @@ Public Class TimerJobTests
     End Sub
 
     <Fact>
-    Public Sub ResumeContinuesARunningAndAPausedStopwatch()
-        For Each st In {2, 4}                                                            ' RUN, WAIT with laps
+    Public Sub ResumeContinuesARunningAndAPausedStopwatchAndResetsOneWithoutLaps()
+        For Each st In {2, 4, 3}                                                         ' RUN, WAIT with laps, LAP without
             Using f = Open()
                 Dim dbm As C_DBMan = GetPrivate(f, "_dbm")
                 Dim t As New C_Timer(dbm, New Point()) With {.StartTime = Now.AddSeconds(-70), .StatusId = st, .IsPause = st = 4}
                 dbm.UpdateTimer(t)
                 Dim laps As New C_LAPManage
                 laps.AddLap(TimeSpan.FromSeconds(10), "") : laps.AddLap(TimeSpan.FromSeconds(20), "")
-                dbm.InsertLapHistory(t.Id, laps)
+                If st <> 3 Then dbm.InsertLapHistory(t.Id, laps)
                 ' what the start does with "id": the saved timer and its status, then Rejume
                 t = New C_Timer(dbm, t.Id, New Point())
                 SetPrivate(f, "_Timer", t)
@@ -80,6 +80,10 @@ Public Class TimerJobTests
                 CallPrivate(f, "F_Main_Rejume")
                 If st = 2 Then
                     Assert.True(WaitFor(Function() Shown(f).StartsWith("00.00:01:1")))
+                ElseIf st = 3 Then
+                    Assert.Equal(1L, Row(t.Id)(7))
+                    Key(f, Keys.F5)
+                    Assert.Equal(2L, Row(t.Id)(7))
                 Else
                     Thread.Sleep(300)
                     Assert.Equal("00.00:00:30", Shown(f))
@@ -134,7 +138,9 @@ Public Class TimerJobTests
             Assert.Equal(2, laps.Count)
             Assert.All(laps, Sub(s) Assert.InRange(s, 0.29, 1))
             Assert.Equal(CDbl(Row(Id(f))(6)), laps.Sum, 3)
-            f.Close()
+            ' closed while running: stored idle, so it reopens at zero
+            Key(f, Keys.F5) : f.Close()
+            Assert.Equal(1L, Row(Id(f))(7))
         End Using
     End Sub
 
@@ -270,11 +276,16 @@ Public Class TimerJobTests
             Dim s As C_SoundCtrl = GetPrivate(f, "_soundCtrl")
             s.AudioPath = t.AlarmPath
             GetPrivate(f, "nudInputTime").Value = 4
+            Dim counted As New List(Of Double), sw = Stopwatch.StartNew()
+            AddHandler DirectCast(GetPrivate(f, "bwt543"), ComponentModel.BackgroundWorker).ProgressChanged, Sub() counted.Add(sw.Elapsed.TotalSeconds)
             Key(f, Keys.F5)
             Assert.True(WaitFor(Function() s.IsPlaying(), 3000))                        ' interval at 2 s left
             Assert.NotEqual("TIME OUT", Shown(f))
             Assert.True(WaitFor(Function() GetPrivate(f, "_soundCtrl543") IsNot Nothing AndAlso GetPrivate(f, "_soundCtrl543").IsPlaying()))
             Assert.True(WaitFor(Function() Shown(f) = "TIME OUT", 5000))
+            ' the last seconds are counted a second apart (a sleep only makes them later)
+            Assert.True(counted.Count >= 2)
+            Assert.All(counted.Skip(1).Zip(counted, Function(a, b) a - b), Sub(gap) Assert.True(gap >= 0.9, gap.ToString))
             WaitFor(Function() False, 2500)
             Assert.True(s.IsPlaying())                                                   ' repeats past its length
             Key(f, Keys.F5)
@@ -284,15 +295,28 @@ Public Class TimerJobTests
     End Sub
 
     <Fact>
-    Public Sub AlarmVoiceSpeaksIntervalAndTimeOut()
-        Using f = Open()
+    Public Sub AlarmVoiceChosenInThePaneSpeaksIntervalLastSecondsAndTimeOut()
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")    ' the pane lists the culture's voices
+        Dim f = Open()
+        Thread.CurrentThread.CurrentCulture = culture
+        Using f
+            Directory.CreateDirectory("Media")                                           ' the system sounds the pane lists
+            CallPrivate(f, "btnAlarmConfig_Click")
+            GetPrivate(f, "cbxUseAlarm").Checked = True : GetPrivate(f, "cbxUseVoice").Checked = True : GetPrivate(f, "cbx543").Checked = True
+            GetPrivate(f, "nudInterval").Value = 2
+            Dim cmb = GetPrivate(f, "cmbVoiceName")
+            cmb.SelectedIndex = cmb.Items.IndexOf("Japanese")
+            CallPrivate(f, "btnSaveSound_Click")
             CallPrivate(f, "btnSCchange_Click")
-            Dim t As C_Timer = GetPrivate(f, "_Timer")
-            t.IsAlarm = True : t.IsVoice = True : t.AlarmInterval = 2
             GetPrivate(f, "nudInputTime").Value = 4
             Key(f, Keys.F5)
-            ' each prompt is one espeak-ng process of the speech stand-in
+            ' each prompt is one espeak-ng process of the speech stand-in, in the voice chosen
+            Dim voice = Function(ctrl As Object) GetPrivate(GetPrivate(GetPrivate(ctrl, "_Voice"), "_SpeachSyn"), "_voice")
             Dim syn = GetPrivate(GetPrivate(GetPrivate(f, "_soundCtrl"), "_Voice"), "_SpeachSyn")
+            Assert.Equal("Japanese", voice(GetPrivate(f, "_soundCtrl")))
+            Assert.True(WaitFor(Function() GetPrivate(f, "_soundCtrl543") IsNot Nothing))
+            Assert.True(WaitFor(Function() "Japanese".Equals(voice(GetPrivate(f, "_soundCtrl543")))))
             Dim said As New List(Of Process)
             Dim heard = Function(n As Integer) WaitFor(Function()
                                                            Dim p As Process = GetPrivate(syn, "_proc")
