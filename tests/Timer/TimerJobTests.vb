@@ -312,11 +312,11 @@ Public Class TimerJobTests
             GetPrivate(f, "nudInputTime").Value = 4
             Key(f, Keys.F5)
             ' each prompt is one espeak-ng process of the speech stand-in, in the voice chosen
-            Dim voice = Function(ctrl As Object) GetPrivate(GetPrivate(GetPrivate(ctrl, "_Voice"), "_SpeachSyn"), "_voice")
-            Dim syn = GetPrivate(GetPrivate(GetPrivate(f, "_soundCtrl"), "_Voice"), "_SpeachSyn")
-            Assert.Equal("Japanese", voice(GetPrivate(f, "_soundCtrl")))
+            Dim synOf = Function(ctrl As Object) GetPrivate(GetPrivate(ctrl, "_Voice"), "_SpeachSyn")
+            Dim syn = synOf(GetPrivate(f, "_soundCtrl"))
+            Assert.Equal("Japanese", GetPrivate(syn, "_voice"))
             Assert.True(WaitFor(Function() GetPrivate(f, "_soundCtrl543") IsNot Nothing))
-            Assert.True(WaitFor(Function() "Japanese".Equals(voice(GetPrivate(f, "_soundCtrl543")))))
+            Assert.True(WaitFor(Function() "Japanese".Equals(GetPrivate(synOf(GetPrivate(f, "_soundCtrl543")), "_voice"))))
             Dim said As New List(Of Process)
             Dim heard = Function(n As Integer) WaitFor(Function()
                                                            Dim p As Process = GetPrivate(syn, "_proc")
