@@ -180,6 +180,7 @@ Public Class C_ProcMessage
         Try
             p = System.Diagnostics.Process.Start(path)
         Catch ex As Exception
+            Throw
 
         Finally
             If p IsNot Nothing Then
