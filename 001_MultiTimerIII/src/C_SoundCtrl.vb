@@ -76,8 +76,11 @@ Public Class C_SoundCtrl
             ' returns.
             Dim orgrate As Integer = _Voice.Rate
             _Voice.Rate = rate
-            _Voice.Say(word, isar)
-            _Voice.Rate = orgrate
+            Try
+                _Voice.Say(word, isar)
+            Finally
+                _Voice.Rate = orgrate
+            End Try
 
             Return True
         Catch ex As Exception
