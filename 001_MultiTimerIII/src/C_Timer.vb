@@ -258,7 +258,7 @@ Public Class C_Timer
     ''' "12311830" means Dec 31 at 18:30.
     ''' </summary>
     Private Sub initializeCDP(ByVal pt As Point, ByVal timevalue As String)
-        ' pId is not assigned here.
+        pId = -1
         pProcId = -1
         pTimerTypeId = 2
         pStartTime = Nothing
@@ -275,11 +275,18 @@ Public Class C_Timer
                 cv = New Date(td1.Year, CInt(timevalue.Substring(0, 2)), CInt(timevalue.Substring(2, 2)), CInt(timevalue.Substring(4, 2)), 0, 0)
             Case 8
                 cv = New Date(td1.Year, CInt(timevalue.Substring(0, 2)), CInt(timevalue.Substring(2, 2)), CInt(timevalue.Substring(4, 2)), CInt(timevalue.Substring(6, 2)), 0)
+            Case Else
+                Throw New ArgumentException("日時の桁数が不正です", "timevalue")
         End Select
-        ' A target at or before now moves to the same month, day and time next year, not to the
-        ' next day. For example, "09" entered at 10:00 gives 09:00 on this date next year.
+        ' A target at or before now moves to the next day for 2 or 4 digits, and to the same
+        ' month, day and time next year for 6 or 8 digits. For example, "09" entered at 10:00
+        ' gives 09:00 tomorrow.
         If cv.Ticks <= td1.Ticks Then
-            cv = cv.AddYears(1)
+            If timevalue.Length <= 4 Then
+                cv = cv.AddDays(1)
+            Else
+                cv = cv.AddYears(1)
+            End If
         End If
         pEndTime = cv
         ' CountValue is the number of seconds from now until EndTime, including fractions. For
@@ -655,6 +662,10 @@ Public Class C_Timer
             End If
 
         Catch ex As Exception
+            Try
+                pDbm.Tcd.EndTransactionSL3(False)
+            Catch
+            End Try
             Return False
         End Try
 

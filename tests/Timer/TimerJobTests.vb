@@ -57,6 +57,8 @@ Public Class TimerJobTests
             ps.Add(StartProgram("MT_III.exe", "XX CD 90"))                              ' four arguments without ST
             Assert.True(WaitFor(Function() C_ProcMessage.FindWindow(Nothing, "障害") <> IntPtr.Zero, 15000))
             Assert.Null(Row(8))
+            Dim passed As New C_Timer(dbm, New Point(), Now.ToString("HHmm"))            ' a time already passed today: tomorrow
+            Assert.InRange(passed.CountValue, 86000D, 86400D)
         Finally
             ps.ForEach(Sub(p) If Not p.HasExited Then p.Kill())
         End Try
