@@ -13,6 +13,8 @@ Partial Public Class F_Main
     Private Sub bwtSW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwtSW.DoWork
         Try
             Dim loopCount As Integer = 0
+            Dim pollSW As Stopwatch = Stopwatch.StartNew()
+            Dim nextAlarmMs As Long = 1000
             _wts = New TimeSpan(0)
 
             _Is1stInterval = True
@@ -21,7 +23,7 @@ Partial Public Class F_Main
             If cbxHiPrecision.Checked Then
                 ' Starting at 1000 means 1000 Mod 50 = 0, so the display updates on the very
                 ' first pass. After that it updates every 50 passes (about 50 ms) and plays
-                ' the alarm check every 1000 passes (about 1 s).
+                ' the alarm check once every second of elapsed time.
                 loopCount = 1000
                 While True
                     If bwtSW.CancellationPending Then
@@ -36,8 +38,11 @@ Partial Public Class F_Main
                         ' multiple of 50, so the count always passes 0 on a Mod 50 step.
                         If loopCount <= 0 Then
                             loopCount = 1000
-                            bwtSW.ReportProgress(90)
                         End If
+                    End If
+                    If pollSW.ElapsedMilliseconds >= nextAlarmMs Then
+                        nextAlarmMs = nextAlarmMs + 1000
+                        bwtSW.ReportProgress(90)
                     End If
                     Thread.Sleep(1)
                     loopCount = loopCount - 1
@@ -597,10 +602,12 @@ Partial Public Class F_Main
                 lblDisplayTime.BackColor = CD_BGCOLOR
                 lblDisplayMsec.BackColor = CD_BGCOLOR
                 lblDisplayMsec.Image = _cv
+                If _g IsNot Nothing Then _g.Dispose()
                 _g = Graphics.FromImage(lblDisplayMsec.Image)
                 _g.FillRectangle(CD_PRGBGBRSHCOLER, 0, 0, _cv.Width, _cv.Height)
                 lblDisplayMsec.Invalidate()
                 lblDisplayTime.Image = _cvt
+                If _gt IsNot Nothing Then _gt.Dispose()
                 _gt = Graphics.FromImage(lblDisplayTime.Image)
                 _gt.FillRectangle(CD_PRGBGBRSHCOLER, 0, 0, _cvt.Width, _cvt.Height)
                 lblDisplayTime.Invalidate()
@@ -660,12 +667,13 @@ Partial Public Class F_Main
         Try
             ' Without a high-resolution Stopwatch the mode is refused. A spoken message
             ' replaces the dialog when voice commands are active.
-            If Stopwatch.IsHighResolution = False Then
+            If cbxHiPrecision.Checked AndAlso Stopwatch.IsHighResolution = False Then
                 If _Timer.IsVoiceCommand AndAlso _soundCtrl IsNot Nothing Then
                     _soundCtrl.PlayVoice("このシステムでは、ハイプレモードに対応していません", False, 0)
                 Else
                     MessageBox.Show("このシステムでは、ハイプレモードに対応していません", "未対応", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
+                cbxHiPrecision.Checked = False
                 Return
             End If
 
@@ -678,7 +686,7 @@ Partial Public Class F_Main
                     _SW.Reset()
                 End If
             Else
-                _SW.Reset()
+                If _SW IsNot Nothing Then _SW.Reset()
                 _SW = Nothing
             End If
 
