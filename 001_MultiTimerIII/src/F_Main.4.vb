@@ -116,7 +116,7 @@ Partial Public Class F_Main
 
             'アラームパスが指定されていればそれを初期フォルダにする
             If _Timer.AlarmPath <> "" Then
-                Me.ofdMain.InitialDirectory = _Timer.AlarmPath
+                Me.ofdMain.InitialDirectory = Path.GetDirectoryName(_Timer.AlarmPath)
             Else
                 '何も指定されていない場合はマイミュージックを表示する
                 Me.ofdMain.InitialDirectory = _
@@ -164,7 +164,7 @@ Partial Public Class F_Main
             'フィルタを指定する
             Me.ofdMain.Filter = _filter
             'ダイアログボックスを表示する
-            Me.ofdMain.ShowDialog(Me)
+            If Me.ofdMain.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             '選択されたファイルの場所・名称を取得する
             Dim fileName As String = Me.ofdMain.FileName
             '選択されたファイルの場所・名称を表示する
