@@ -517,18 +517,22 @@ Partial Public Class F_Main
     Private Sub F_Main_TimeOut(sender As Object, e As EventArgs) Handles Me.TimeOut
 
         Try
-            If _Timer.IsVoice Then
-                _soundCtrl.PlayVoice(txtComment.Text, _Timer.IsAlarmAutoRepeat)
-            Else
-                If _Timer.IsAlarmAutoRepeat Then
-                    _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMLOOP
+            Try
+                If _Timer.IsVoice Then
+                    _soundCtrl.PlayVoice(txtComment.Text, _Timer.IsAlarmAutoRepeat)
                 Else
-                    _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE
-                End If
-                ' In audio mode, auto repeat loops the sound; otherwise it plays once.
-                _soundCtrl.PlayAudio("")
+                    If _Timer.IsAlarmAutoRepeat Then
+                        _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMLOOP
+                    Else
+                        _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE
+                    End If
+                    ' In audio mode, auto repeat loops the sound; otherwise it plays once.
+                    _soundCtrl.PlayAudio("")
 
-            End If
+                End If
+            Catch ex As Exception
+
+            End Try
 
             Me.WindowState = FormWindowState.Normal
             ' Setting TopMost and then clearing it brings the window to the front without leaving
