@@ -37,15 +37,16 @@ Public Class C_AudioTool
 
     Public Function LoadAudio(ByVal file As String) As Boolean
         Try
-            Dim filest As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim nFileLen As Integer = CInt(filest.Length)
-            ' The buffer is sized to the whole file. An empty file gives an empty array and a
-            ' False result, and a file over 2 GB overflows CInt and also returns False.
-            ReDim Me._soundBytes(0 To nFileLen - 1)
-            If filest.Read(_soundBytes, 0, CInt(filest.Length)) > 0 Then
-                Return True
-            End If
-            Return False
+            Using filest As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim nFileLen As Integer = CInt(filest.Length)
+                ' The buffer is sized to the whole file. An empty file gives an empty array and a
+                ' False result, and a file over 2 GB overflows CInt and also returns False.
+                ReDim Me._soundBytes(0 To nFileLen - 1)
+                If filest.Read(_soundBytes, 0, CInt(filest.Length)) > 0 Then
+                    Return True
+                End If
+                Return False
+            End Using
         Catch ex As Exception
             Return False
         End Try
@@ -166,6 +167,10 @@ Public Class C_AudioTool
                 Do
                     If .playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         Exit Do
+                    End If
+                    If _IsPlayStop OrElse .Error.errorCount > 0 Then
+                        .controls.stop()
+                        Exit Sub
                     End If
                     Threading.Thread.Sleep(1000)
                 Loop

@@ -9,6 +9,7 @@ Namespace Global.WMPLib
     Public Class WindowsMediaPlayer
         Public ReadOnly Property settings As New IWMPSettings
         Public ReadOnly Property controls As IWMPControls
+        Public ReadOnly Property [Error] As New IWMPError
         Public Property URL As String = ""
         Friend State As WMPPlayState
         Friend EndTime As DateTime
@@ -26,6 +27,10 @@ Namespace Global.WMPLib
         End Property
     End Class
 
+    Public Class IWMPError
+        Public Property errorCount As Integer
+    End Class
+
     Public Class IWMPSettings
         Public Property autoStart As Boolean = True
         Public Property playCount As Integer = 1
@@ -37,8 +42,11 @@ Namespace Global.WMPLib
             _p = p
         End Sub
 
+        ' A file that the stand-in can't time (missing, or not a WAV) is a media error.
         Public Sub play()
-            _p.EndTime = DateTime.Now.AddSeconds(WavSeconds(_p.URL) * _p.settings.playCount)
+            Dim seconds = WavSeconds(_p.URL)
+            If seconds = 0 Then _p.Error.errorCount += 1
+            _p.EndTime = DateTime.Now.AddSeconds(seconds * _p.settings.playCount)
             _p.State = WMPPlayState.wmppsPlaying
         End Sub
 

@@ -16,6 +16,9 @@ Public Class TimerPaneTests
             Assert.Equal(1, lbx.Items.Count)
             Ctl(f, "cbxUseAlarm").Checked = True
             Dim snd = GetPrivate(f, "_soundCtrl")
+            ' a missing sound ends its media player thread, so the next sound gets a player
+            snd.AudioPath = "Media/gone.wav" : snd.PlayAudio()
+            Assert.True(WaitFor(Function() Not GetPrivate(GetPrivate(snd, "_AudioUtil"), "_bgThread").IsAlive))
             ' choosing a sound plays it
             lbx.SelectedIndex = -1
             lbx.SelectedIndex = 0
