@@ -470,7 +470,7 @@ Public Class C_TableManager
                     Case ALTER_COMAND.ADD_NOTNULL
                         ' The full type string is repeated because ALTER COLUMN restates the
                         ' column definition, including size, along with NOT NULL.
-                        sqlstr.AppendLine(" ALTER COLUMN " & tmp.Name & " " & C_NewField.GetQueryTypeString(tmp, dbtype) & " NOT NULL")
+                        sqlstr.AppendLine(" ALTER COLUMN " & tmp.Name & " " & C_NewField.GetQueryTypeString(New C_NewField(tmp.Name, tmp.StructType, tmp.Length, tmp.DotLength), dbtype) & " NOT NULL")
 
                 End Select
 
