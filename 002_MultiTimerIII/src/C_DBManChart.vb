@@ -729,9 +729,11 @@ Public Class C_DBManChart
             Dim tmid As String = CType(clx(0), CLapGrpList).TimerId.ToString
             Dim idx As Integer = 0
 
-            'SET MAXIMUM LAP ANS APPEND SQL STR FOR TIME
             For Each itm As CLapGrpList In clx
                 If itm.LapCount > maxlap Then maxlap = itm.LapCount
+            Next
+            'SET MAXIMUM LAP ANS APPEND SQL STR FOR TIME
+            For Each itm As CLapGrpList In clx
                 'SELECT TIMER AND MAKE UNION SELECT
                 If tmid <> CType(clx(idx), CLapGrpList).TimerId.ToString Then
                     If sql <> "" Then sql &= " UNION "
@@ -807,7 +809,7 @@ Public Class C_DBManChart
             ' The check only guards against Nothing; the dataset may be cleared or hold the last
             ' average query, which ConvertTick2DateCompare does not read.
             If pTcd.WorkDataSet IsNot Nothing Then
-                ConvertTick2DateCompare(isAvg, isAvgAll, clx.Count, maxcnt)
+                If Not ConvertTick2DateCompare(isAvg, isAvgAll, clx.Count, maxcnt) Then Return False
             End If
 
             Return True
@@ -816,13 +818,11 @@ Public Class C_DBManChart
         End Try
     End Function
     ''' <summary>
-    ''' tm is not read; True is returned whatever SelectStackComparLap reports, so the outcome shows
-    ''' only in ComparePivotTable.
+    ''' tm is not read; the result is SelectStackComparLap's.
     ''' </summary>
     Public Function SelectPivot(tm As C_Timer, clx As CheckedListBox.CheckedItemCollection, typ As DataVisualization.Charting.SeriesChartType) As Boolean
         Try
-            SelectStackComparLap(clx, typ)
-            Return True
+            Return SelectStackComparLap(clx, typ)
         Catch ex As Exception
             Return False
         End Try

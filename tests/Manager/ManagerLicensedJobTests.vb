@@ -171,6 +171,19 @@ Public Class ManagerLicensedJobTests
         tot.DataBind()
         Assert.Equal({1.0, 3.0}, secs(tot.Series(0)))   ' first laps stacked under
         Assert.Equal({2.0, 6.0}, secs(tot.Series(1)))   ' the second laps
+        ' the totals of all timers, where a later timer's second group has more laps
+        Dim dbm As C_DBMan = GetPrivate(f, "_dbm"), tm2 As New C_Timer(dbm, New Point())
+        Laps(dbm, tm2, 1) : Laps(dbm, tm2, 1, 2, 3)
+        GetPrivate(v, "cbxOtherTimerTotal").Checked = True
+        For Each i In {0, 1, 10, 11}
+            clx2.SetItemChecked(i, True)
+        Next
+        CallPrivate(v, "btnChartB_Click")
+        Assert.Equal(4, CType(GetPrivate(v, "_dbmc"), C_DBManChart).ComparePivotTable.Rows.Count)
+        ' the average and the other timers exclude each other: the box checked last stays
+        GetPrivate(v, "cbxOtherTimer").Checked = True
+        GetPrivate(v, "cbxInComAvg").Checked = True
+        Assert.Equal({True, False}, {GetPrivate(v, "cbxInComAvg").Checked, GetPrivate(v, "cbxOtherTimer").Checked})
         v.Close()
         f.Close()
     End Sub
