@@ -9,13 +9,13 @@ Public Class C_ValueConverter
                 Return ""
             End If
 
-            ' Only numeric values come back as text; any other text, such as "abc", gives "" just
-            ' like null or DBNull.
+            ' Numeric values and any other text, such as "abc", come back as text; only null or
+            ' DBNull give "".
             If (IsNumeric(inObj)) Then
                 Return CStr(inObj)
             End If
 
-            Return ""
+            Return CStr(inObj)
         Catch ex As Exception
             Return ""
         End Try
