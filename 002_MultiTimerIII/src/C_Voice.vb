@@ -64,10 +64,14 @@ Public Class C_Voice
         Try
             _isStopVoice = False
             If isar Then
-                ' Queues another copy of the text every second; DoEvents keeps the UI responsive
-                ' so SayCancelAll can set the flag and end this loop.
+                ' Queues another copy of the text one second after the previous one finishes; DoEvents
+                ' keeps the UI responsive so SayCancelAll can set the flag and end this loop.
                 Do While Not _isStopVoice
-                    _SpeachSyn.SpeakAsync(word)
+                    Dim curPrompt As Prompt = _SpeachSyn.SpeakAsync(word)
+                    Do While Not curPrompt.IsCompleted AndAlso Not _isStopVoice
+                        System.Windows.Forms.Application.DoEvents()
+                        Threading.Thread.Sleep(50)
+                    Loop
                     System.Windows.Forms.Application.DoEvents()
                     Threading.Thread.Sleep(1000)
                     System.Windows.Forms.Application.DoEvents()

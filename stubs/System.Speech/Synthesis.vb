@@ -31,13 +31,21 @@ Namespace Global.System.Speech.Synthesis
         End Sub
 
         ' One espeak-ng process per prompt, queued as the real synthesizer queues its prompts.
-        Public Sub SpeakAsync(textToSpeak As String)
+        Public Function SpeakAsync(textToSpeak As String) As Prompt
             Dim args = "-b 1 --stdin -s " & CInt(175 * 3 ^ (Rate / 10)) & If(_voice Is Nothing, "", " -v " & _voice)
+            Dim queued As New Prompt
             SyncLock Me
                 Dim gen = _gen
-                _queue = _queue.ContinueWith(Sub() Speak(gen, args, textToSpeak))
+                _queue = _queue.ContinueWith(Sub()
+                                                 Try
+                                                     Speak(gen, args, textToSpeak)
+                                                 Finally
+                                                     queued.Completed = True
+                                                 End Try
+                                             End Sub)
             End SyncLock
-        End Sub
+            Return queued
+        End Function
 
         Private Sub Speak(gen As Integer, args As String, prompt As String)
             Dim p As Process
@@ -58,6 +66,15 @@ Namespace Global.System.Speech.Synthesis
                 If _proc IsNot Nothing AndAlso Not _proc.HasExited Then _proc.Kill()
             End SyncLock
         End Sub
+    End Class
+
+    Public Class Prompt
+        Friend Completed As Boolean
+        Public ReadOnly Property IsCompleted As Boolean
+            Get
+                Return Completed
+            End Get
+        End Property
     End Class
 
     Public Class InstalledVoice
