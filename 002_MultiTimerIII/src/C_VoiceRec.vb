@@ -240,8 +240,9 @@ Public Class C_VoiceRec
         End Try
     End Sub
     Public Function Open(gb As GrammarBuilder) As SpeechRecognitionEngine
+        Dim se As SpeechRecognitionEngine = Nothing
         Try
-            Dim se As SpeechRecognitionEngine = New SpeechRecognitionEngine()
+            se = New SpeechRecognitionEngine()
 
             AddHandler se.SpeechRecognized, AddressOf recogEngine_SpeechRecognized
 
@@ -259,6 +260,11 @@ Public Class C_VoiceRec
         Catch ex As Exception
 
             ' On failure the caller gets Nothing, and Close then skips the engine cleanup.
+            If se IsNot Nothing Then
+                RemoveHandler se.SpeechRecognized, AddressOf recogEngine_SpeechRecognized
+                RemoveHandler se.SpeechHypothesized, AddressOf recogEngine_SpeechHypothesized
+                se.Dispose()
+            End If
             Return Nothing
         End Try
     End Function
@@ -628,7 +634,6 @@ Public Class C_VoiceRec
 
 
                                 Case "0404"
-                                    _Voice.Say(InputDateTime.Month + "がつ", False)
 
                                     ' Single digits are padded so each part is two characters: "3"
                                     ' becomes "03". An empty workNumber clears the part, which
@@ -639,34 +644,35 @@ Public Class C_VoiceRec
                                         InputDateTime.Month = InputDateTime.workNumber
                                     End If
                                     InputDateTime.workNumber = ""
+                                    _Voice.Say(InputDateTime.Month + "がつ", False)
 
 
                                 Case "0405"
-                                    _Voice.Say(InputDateTime.Day + "にち", False)
                                     If InputDateTime.workNumber.Length = 1 Then
                                         InputDateTime.Day = "0" + InputDateTime.workNumber
                                     Else
                                         InputDateTime.Day = InputDateTime.workNumber
                                     End If
                                     InputDateTime.workNumber = ""
+                                    _Voice.Say(InputDateTime.Day + "にち", False)
 
                                 Case "0406"
-                                    _Voice.Say(InputDateTime.Hour + "じ", False)
                                     If InputDateTime.workNumber.Length = 1 Then
                                         InputDateTime.Hour = "0" + InputDateTime.workNumber
                                     Else
                                         InputDateTime.Hour = InputDateTime.workNumber
                                     End If
                                     InputDateTime.workNumber = ""
+                                    _Voice.Say(InputDateTime.Hour + "じ", False)
 
                                 Case "0407"
-                                    _Voice.Say(InputDateTime.Minutes + "ふん", False)
                                     If InputDateTime.workNumber.Length = 1 Then
                                         InputDateTime.Minutes = "0" + InputDateTime.workNumber
                                     Else
                                         InputDateTime.Minutes = InputDateTime.workNumber
                                     End If
                                     InputDateTime.workNumber = ""
+                                    _Voice.Say(InputDateTime.Minutes + "ふん", False)
 
                             End Select
 
