@@ -47,13 +47,19 @@ Class DB_Connection
     ''' </summary>
     ''' <returns></returns>
     Public ReadOnly Property Connected As Boolean
+        Get
+            Return connection IsNot Nothing AndAlso connection.State = System.Data.ConnectionState.Open
+        End Get
+    End Property
 
     ''' <summary>
     ''' DBと接続します
     ''' </summary>
     Private Sub dbConnect()
 
-        connection.Open()
+        If connection.State <> System.Data.ConnectionState.Open Then
+            connection.Open()
+        End If
 
     End Sub
 
@@ -131,8 +137,7 @@ Class DB_Connection
         cmd.CommandText = sql 'ここにSQL文を書く
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-        connection.Close()
+        Dim rd As SQLiteDataReader = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
 
         dataSelect = rd
 
@@ -217,7 +222,7 @@ Class DB_Connection
         Try
             rd = cmd.ExecuteReader()
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' To store the data we'll extract.
@@ -261,9 +266,13 @@ Class DB_Connection
         Next
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Using rd As SQLiteDataReader = cmd.ExecuteReader()
+            End Using
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
@@ -289,9 +298,13 @@ Class DB_Connection
         Next
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Using rd As SQLiteDataReader = cmd.ExecuteReader()
+            End Using
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
@@ -313,9 +326,13 @@ Class DB_Connection
         cmd.Parameters.Add(New SQLiteParameter(param_nm, param_val))
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Using rd As SQLiteDataReader = cmd.ExecuteReader()
+            End Using
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
@@ -333,9 +350,13 @@ Class DB_Connection
         cmd.CommandText = sql 'ここにSQL文を書く
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Using rd As SQLiteDataReader = cmd.ExecuteReader()
+            End Using
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
