@@ -66,6 +66,7 @@ Public Class D_InportTimer
                 End If
                 _InportDBM.SelectAllLapHistory(cnvTimer.Id)
                 If _InportDBM.Tcd.GetDataCount > 0 Then
+                    nowLapGrpId = -1
                     Dim rowLap As DataRow
                     For Each rowLap In _InportDBM.Tcd.WorkDataSet.Tables(0).Rows
                         ' A new group id is requested only when the source group id differs from
@@ -169,7 +170,7 @@ Public Class D_InportTimer
                 If dgvTimer.Rows.Count - 1 > _ScrollOldValue Then dgvTimer.FirstDisplayedScrollingRowIndex = _ScrollOldValue
             End If
         Catch ex As Exception
-
+            MessageBox.Show("読込失敗" & vbNewLine & ex.Message, "DBエラー", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
