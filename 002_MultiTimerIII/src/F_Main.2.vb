@@ -69,8 +69,9 @@ Partial Public Class F_Main
         End Try
     End Sub
     Private Sub F_Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Each step has its own Try, so a failure inside one step is swallowed there and the later
-        ' steps still run. Initialize must run first because the other steps use _dbm and _config.
+        ' Each step after Initialize has its own Try, so a failure inside one of them is swallowed
+        ' there and the later steps still run. A failure in Initialize is reported and the form
+        ' closes. Initialize must run first because the other steps use _dbm and _config.
         Try
             Initialize()
             InitialCtrl()
@@ -80,7 +81,7 @@ Partial Public Class F_Main
             SelfRepaire()
             TimerAutoStart()
         Catch ex As Exception
-
+            Me.Close()
         End Try
     End Sub
     Private Sub F_Main_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
@@ -153,7 +154,8 @@ Partial Public Class F_Main
             ' requests this and does not wait for it.
             Me.Close()
         Catch ex As Exception
-
+            If Not _IsForceClose Then MessageBox.Show("終了処理に失敗しました" & vbCrLf & ex.Message, "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Close()
         End Try
     End Sub
 
@@ -190,7 +192,8 @@ Partial Public Class F_Main
             bwAudit.RunWorkerAsync()
 
         Catch ex As Exception
-
+            MessageBox.Show("初期化に失敗しました" & vbCrLf & ex.Message, "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
     End Sub
@@ -298,25 +301,24 @@ Partial Public Class F_Main
     Private Sub InitArrowCtrl()
         Try
             Dim bmp As New Bitmap(pnlArrows.Width, pnlArrows.Height)
-            Dim grph As Graphics = Graphics.FromImage(bmp)
-            Dim gp As New GraphicsPath()
-            gp.AddRectangle(grph.VisibleClipBounds)
+            Using grph As Graphics = Graphics.FromImage(bmp), gp As New GraphicsPath()
+                gp.AddRectangle(grph.VisibleClipBounds)
 
-            '描画に使うブラシの作成
-            Dim pgb As New PathGradientBrush(gp)
-            pgb.CenterColor = Color.LightCyan
-            ' There is one surround colour for each of the rectangle's four corners, and they fade
-            ' toward the light centre.
-            pgb.SurroundColors = New Color() _
-                {Color.CornflowerBlue, Color.CornflowerBlue, Color.CornflowerBlue, Color.CornflowerBlue}
+                '描画に使うブラシの作成
+                Using pgb As New PathGradientBrush(gp)
+                    pgb.CenterColor = Color.LightCyan
+                    ' There is one surround colour for each of the rectangle's four corners, and they fade
+                    ' toward the light centre.
+                    pgb.SurroundColors = New Color() _
+                        {Color.CornflowerBlue, Color.CornflowerBlue, Color.CornflowerBlue, Color.CornflowerBlue}
 
-            '図形を描く
-            grph.FillRectangle(pgb, grph.VisibleClipBounds)
-            pgb.Dispose()
-            grph.Dispose()
+                    '図形を描く
+                    grph.FillRectangle(pgb, grph.VisibleClipBounds)
+                End Using
+            End Using
 
-            ' The bitmap stays in use as the background image, so only the brush and the Graphics
-            ' object are disposed.
+            ' The bitmap stays in use as the background image, so only the brush, the path and the
+            ' Graphics object are disposed.
             pnlArrows.BackgroundImage = bmp
             lblBarLeft.Visible = False
             lblBarRight.Visible = False
