@@ -381,6 +381,7 @@ Partial Public Class F_Main
             Dim sform As F_About = New F_About
             sform.StartPosition = FormStartPosition.CenterScreen
             sform.ShowDialog(Me)
+            sform.Dispose()
         Catch ex As Exception
 
         End Try
@@ -527,7 +528,7 @@ Partial Public Class F_Main
                 MessageBox.Show("バックアップ先フォルダを指定してください", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         Catch ex As Exception
-
+            MessageBox.Show("バックアップ失敗" & vbCrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
