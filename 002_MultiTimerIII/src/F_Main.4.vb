@@ -135,13 +135,13 @@ Partial Public Class F_Main
             'consoleで実行する
             If Not t_args = "" Then
                 ' The executable is started by a relative name. If it cannot be found, the
-                ' exception is swallowed and nothing happens.
+                ' error is shown to the user.
                 System.Diagnostics.Process.Start("MT_III.exe", t_args)
             Else
                 System.Diagnostics.Process.Start("MT_III.exe")
             End If
         Catch ex As Exception
-
+            MessageBox.Show("タイマを起動できませんでした" + vbCrLf + ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -300,7 +300,9 @@ Partial Public Class F_Main
                 Next
                 ' Clears every check and sets _ChekCount back to zero, since the checked rows have
                 ' just been deleted.
-                btnCheckReset.PerformClick()
+                If rdoSTSPAll.Checked = True Then
+                    btnCheckReset.PerformClick()
+                End If
             End If
         Catch ex As Exception
         Finally
@@ -436,9 +438,10 @@ Partial Public Class F_Main
         Try
             ' The flag is written to the database on every toggle, not when the form closes.
             _config.IsWithMainWindow = cbxLinkSmall.Checked
-            _dbm.UpdateConfigMainForm(_config)
+            If Not _dbm.UpdateConfigMainForm(_config) Then Throw New Exception("DB障害")
         Catch ex As Exception
-
+            _config.IsWithMainWindow = Not cbxLinkSmall.Checked
+            MessageBox.Show("設定を保存できませんでした" + vbCrLf + ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -178,10 +178,12 @@ Public Class ManagerJobTests
         GetPrivate(f, "rdoNotRun").Checked = True
         CallPrivate(f, "btnDeleteTimer_Click")
         Assert.Equal({False, True}, {dbm.GetTimer(1), dbm.GetTimer(3)})
-        ' a marked row under all
+        ' a marked row: kept and still marked under not running, deleted under all
         CallPrivate(f, "LoadList")
-        GetPrivate(f, "rdoSTSPAll").Checked = True
         Mark(f, 0)
+        CallPrivate(f, "btnDeleteTimer_Click")
+        Assert.Equal(1, f.ListCheckcnt)
+        GetPrivate(f, "rdoSTSPAll").Checked = True
         CallPrivate(f, "btnDeleteTimer_Click")
         Assert.False(dbm.GetTimer(3))
         f.Close()
