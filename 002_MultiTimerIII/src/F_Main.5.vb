@@ -168,14 +168,22 @@ Partial Public Class F_Main
                     Return
                 End If
                 '連携予定のタイマのコンフィグをUpdate
-                If tmrPrevious IsNot Nothing Then
-                    _dbm.UpdateTimer(tmrPrevious)
+                Try
+                    If tmrPrevious IsNot Nothing Then
+                        If Not _dbm.UpdateTimer(tmrPrevious) Then Throw New Exception("DB障害")
+                        If isOpeningPrev Then C_ProcMessage.WakeUp(tmrPrevious)
+                        isOpeningPrev = False
+                    End If
+                    If tmrNext IsNot Nothing Then
+                        If Not _dbm.UpdateTimer(tmrNext) Then Throw New Exception("DB障害")
+                        If isOpeningNext Then C_ProcMessage.WakeUp(tmrNext)
+                        isOpeningNext = False
+                    End If
+                Catch
                     If isOpeningPrev Then C_ProcMessage.WakeUp(tmrPrevious)
-                End If
-                If tmrNext IsNot Nothing Then
-                    _dbm.UpdateTimer(tmrNext)
                     If isOpeningNext Then C_ProcMessage.WakeUp(tmrNext)
-                End If
+                    Throw
+                End Try
                 '連携タイマ一覧の更新、再表示
                 LoadLinkData()
             Else
@@ -185,6 +193,7 @@ Partial Public Class F_Main
                         )
             End If
         Catch ex As Exception
+            MessageBox.Show("システムエラー" & vbCrLf & ex.Message, "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -496,15 +505,18 @@ Partial Public Class F_Main
             Dim s() As String = e.Data.GetData(DataFormats.FileDrop, False)
             If s.Length > 0 Then
                 For i As Integer = 0 To s.Length - 1
-                    ' Every dropped CSV goes to the timer selected in cmbTimerID, and the result
-                    ' of InCsv is not checked.
-                    If Path.GetExtension(s(i)).Contains("csv") Then
-                        InCsv(CInt(cmbTimerID.SelectedValue), s(i))
+                    ' Every dropped CSV goes to the timer selected in cmbTimerID, and a failed
+                    ' import is reported.
+                    If Path.GetExtension(s(i)).ToLowerInvariant().Contains("csv") Then
+                        If Not InCsv(CInt(cmbTimerID.SelectedValue), s(i)) Then
+                            MessageBox.Show("CSVの取込に失敗しました（一部のみ登録された可能性があります）" & vbCrLf & s(i), "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
                     End If
                 Next
                 LoadLapData()
             End If
         Catch ex As Exception
+            MessageBox.Show("CSV取込エラー" & vbCrLf & ex.Message, "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -530,7 +542,13 @@ Partial Public Class F_Main
                 lap = New C_LAPManage
                 lap.ClrLap()
                 lastNo = -1
+                Dim isFirstRow As Boolean = True
                 For Each lp As DataRow In tcd.Tcd.WorkDataSet.Tables(0).Rows
+                    ' A first row whose order field is not numeric is the template's header line.
+                    If isFirstRow Then
+                        isFirstRow = False
+                        If Not IsNumeric(lp.Item(0)) Then Continue For
+                    End If
                     dtmp = d.AddHours(CInt(lp.Item(1)))
                     dtmp = dtmp.AddMinutes(CInt(lp.Item(2)))
                     ts = dtmp.AddSeconds(CInt(lp.Item(3)))
@@ -666,6 +684,7 @@ Partial Public Class F_Main
                 sw.Dispose()
                 sw.Close()
             End If
+            MessageBox.Show("CSV出力エラー" & vbCrLf & ex.Message, "障害", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
