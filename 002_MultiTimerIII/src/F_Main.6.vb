@@ -33,6 +33,7 @@ Partial Public Class F_Main
             '　表示
             _ViewLapF.Show(Me)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -79,6 +80,8 @@ Partial Public Class F_Main
             f.StartPosition = 4
             f.ShowDialog(Me)
 
+        Finally
+            f.Dispose()
         End Try
     End Sub
     Private Sub tabMenu_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tabMenu.SelectedIndexChanged
@@ -303,10 +306,11 @@ Partial Public Class F_Main
     Private Sub btnSaveConfigVC_Click(sender As Object, e As EventArgs) Handles btnSaveConfigVC.Click
         Try
             ' The in-memory setting changes before the DB write. If the write fails, the error is
-            ' hidden and memory and DB no longer match.
+            ' reported to the user and memory and DB no longer match.
             _config.IsVoiceManagerMode = cbxVoiceCom.Checked
-            _dbm.UpdateConfigVoiceManagerMode(_config)
+            If Not _dbm.UpdateConfigVoiceManagerMode(_config) Then Throw New Exception("DB障害")
         Catch ex As Exception
+            MessageBox.Show("DB障害", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
