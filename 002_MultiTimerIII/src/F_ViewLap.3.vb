@@ -39,7 +39,8 @@ Partial Public Class F_ViewLap
             Me.Height = _DefwsizeY
 
         Catch ex As Exception
-
+            MessageBox.Show("初期化に失敗しました", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.Close()
         End Try
     End Sub
 
@@ -285,7 +286,7 @@ Partial Public Class F_ViewLap
             ' Emptied before each run. SelectComparLaps then rebuilds CompareTable from the
             ' current checks and average options.
             _dbmc.CompareTableList.Clear()
-            _dbmc.SelectComparLaps(pTimer, clxLapGrpNo.CheckedItems, cbxAvg.Checked, cbxAvgAll.Checked)
+            If Not _dbmc.SelectComparLaps(pTimer, clxLapGrpNo.CheckedItems, cbxAvg.Checked, cbxAvgAll.Checked) Then Exit Sub
 
             chtLap.DataSource = _dbmc.CompareTable
 
@@ -420,9 +421,9 @@ Partial Public Class F_ViewLap
                     If cbxAllIn1.Checked Then
                         ' With all-in-one on, every group is written with the fixed id 9999
                         ' instead of its own group id.
-                        OutCsv(9999)
+                        If Not OutCsv(9999) Then Throw New Exception("出力に失敗しました")
                     Else
-                        OutCsv(L.GrpId)
+                        If Not OutCsv(L.GrpId) Then Throw New Exception("出力に失敗しました")
                     End If
                 End If
             Next
@@ -433,7 +434,7 @@ Partial Public Class F_ViewLap
             F.Show(Me)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -557,7 +558,12 @@ Partial Public Class F_ViewLap
 
             If ofdLap.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 txtFile.Text = ofdLap.FileName
-                InCsv()
+                If InCsv() = False Then
+                    MessageBox.Show("取込に失敗しました", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+            Else
+                Exit Sub
             End If
 
             Dim F As New F_AutoCloseMessage With {
@@ -599,6 +605,9 @@ Partial Public Class F_ViewLap
                 If MakeLap() Then
                     '再表示
                     SetControl()
+                Else
+                    MessageBox.Show("追加に失敗しました", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
                 End If
 
             End If
@@ -680,7 +689,13 @@ Partial Public Class F_ViewLap
                         End If
                     Next
                 Else
+                    Dim isFirstRow As Boolean = True
                     For Each DR As DataRow In tDB.Tcd.WorkDataSet.Tables(0).Rows
+                        ' A first row whose order field is not numeric is the template's header line.
+                        If isFirstRow Then
+                            isFirstRow = False
+                            If Not IsNumeric(DR(0)) Then Continue For
+                        End If
                         ' StartTime is the zero Date, so the Date built from columns 1 to 4 has
                         ' ticks equal to the lap length. StartDt and EndDt are reused as scratch
                         ' values here before EndDt gets its real meaning.
