@@ -5,8 +5,8 @@ Partial Public Class F_ViewLap
 
     ''' <summary>
     ''' Builds one lap from the form inputs and inserts it under the group and lap number shown in
-    ''' the labels. Returns False on any exception, so nothing is stored and the lap number does not
-    ''' advance.
+    ''' the labels. Returns False on any exception or a failed insert, so nothing is stored and the
+    ''' lap number does not advance.
     ''' </summary>
     Private Function MakeLap() As Boolean
         Try
@@ -42,12 +42,12 @@ Partial Public Class F_ViewLap
             ' The timer id used here must match the one rdoThisTimer and btnNewGroup used to pick
             ' the group and lap numbers. Otherwise the labels point at another timer's sequence.
             If rdoThisTimer.Checked Then
-                _dbm.InsertLapUnit(pTimer.Id, CInt(lblGrpID.Text), CInt(lblLapNo.Text), lPos2.Ticks.ToString, lpos3.Ticks.ToString, txtGrpTitle.Text.Trim)
+                If Not _dbm.InsertLapUnit(pTimer.Id, CInt(lblGrpID.Text), CInt(lblLapNo.Text), lPos2.Ticks.ToString, lpos3.Ticks.ToString, txtGrpTitle.Text.Trim) Then Return False
                 ' The lap number is re-read after each insert, so the next MakeLap call continues
                 ' the same group.
                 lblLapNo.Text = _dbm.GetNewLapNo(pTimer.Id, CInt(lblGrpID.Text)).ToString
             Else '他のタイマーへ登録
-                _dbm.InsertLapUnit(9999, CInt(lblGrpID.Text), CInt(lblLapNo.Text), lPos2.Ticks.ToString, lpos3.Ticks.ToString, txtGrpTitle.Text.Trim)
+                If Not _dbm.InsertLapUnit(9999, CInt(lblGrpID.Text), CInt(lblLapNo.Text), lPos2.Ticks.ToString, lpos3.Ticks.ToString, txtGrpTitle.Text.Trim) Then Return False
                 lblLapNo.Text = _dbm.GetNewLapNo(9999, CInt(lblGrpID.Text)).ToString
             End If
 
@@ -65,12 +65,12 @@ Partial Public Class F_ViewLap
     ''' </summary>
     ''' <returns></returns>
     Private Function OutCsv(gid As Integer) As Boolean
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
             'エンコード
             Dim enc As System.Text.Encoding
             enc = System.Text.Encoding.GetEncoding("Shift_JIS")
 
-            Dim sw As System.IO.StreamWriter
             ' For gid 9999 the file name gets "ALL" and is opened in append mode, so repeated
             ' calls build up one file. Every other gid overwrites its own file.
             If gid = 9999 Then
@@ -170,6 +170,7 @@ Partial Public Class F_ViewLap
             Return True
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
 
 
             Return False
@@ -247,7 +248,7 @@ Partial Public Class F_ViewLap
     Private Sub cbxInComAvg_CheckedChanged(sender As Object, e As EventArgs) Handles cbxInComAvg.CheckedChanged
         Try
             'プルダウン　他のタイマ
-            cbxOtherTimer.Checked = False
+            If cbxInComAvg.Checked Then cbxOtherTimer.Checked = False
 
             clxLapGrpNo.Items.Clear()
 
@@ -286,7 +287,7 @@ Partial Public Class F_ViewLap
     Private Sub cbxIsComTotalLap_CheckedChanged(sender As Object, e As EventArgs) Handles cbxIsComTotalLap.CheckedChanged
         Try
             'プルダウン　他のタイマ
-            cbxOtherTimerTotal.Checked = False
+            If cbxIsComTotalLap.Checked Then cbxOtherTimerTotal.Checked = False
 
             clxLapGrpNo2.Items.Clear()
 
@@ -432,7 +433,7 @@ Partial Public Class F_ViewLap
     Private Sub vbxOtherTimer_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimer.CheckedChanged
         Try
             '平均値
-            cbxInComAvg.Checked = False
+            If cbxOtherTimer.Checked Then cbxInComAvg.Checked = False
 
             clxLapGrpNo.Items.Clear()
 
@@ -465,7 +466,7 @@ Partial Public Class F_ViewLap
     Private Sub cbxOtheTimerTotal_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimerTotal.CheckedChanged
         Try
             '平均
-            cbxIsComTotalLap.Checked = False
+            If cbxOtherTimerTotal.Checked Then cbxIsComTotalLap.Checked = False
 
             clxLapGrpNo2.Items.Clear()
 
