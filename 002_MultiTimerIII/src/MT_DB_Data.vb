@@ -63,8 +63,7 @@ Public Class MT_DB_Data
         cmd.CommandText = sql 'ここにSQL文を書く
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-        connection.Close()
+        Dim rd As SQLiteDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         dataSelect = rd
 
@@ -184,9 +183,13 @@ Public Class MT_DB_Data
         Next
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Dim rd As SQLiteDataReader = cmd.ExecuteReader()
+            rd.Close()
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
@@ -214,9 +217,13 @@ Public Class MT_DB_Data
         cmd.Parameters.Add(New SQLiteParameter(param_nm, param_val))
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Dim rd As SQLiteDataReader = cmd.ExecuteReader()
+            rd.Close()
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
@@ -240,9 +247,13 @@ Public Class MT_DB_Data
         cmd.CommandText = sql 'ここにSQL文を書く
 
         ' SQL発行→応答取得
-        Dim rd As SQLiteDataReader = cmd.ExecuteReader()
-
-        connection.Close()
+        Try
+            Dim rd As SQLiteDataReader = cmd.ExecuteReader()
+            rd.Close()
+        Finally
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 
