@@ -234,6 +234,7 @@ Module MCommon
             gp.FillEllipse(pgb, gp.VisibleClipBounds)
             ' (Brushは、Dispose()すること)
             pgb.Dispose()
+            path.Dispose()
 
             gp.Dispose()
             Return canvas
