@@ -406,16 +406,10 @@ Public Class TcDbClass
                         ' In AUTO mode the connection is expected to be open with a transaction
                         ' from DoBeginTransaction or DoBeginTransactionAuto. SQL Server rejects a
                         ' command on that connection unless it carries the pending transaction.
-                        ' The transaction is copied from the previous SelectCommand whenever one
-                        ' exists, even if that one had none. _Trnsaction is used only when the
-                        ' adapter never had a SelectCommand.
-                        If _dataAdapter.SelectCommand IsNot Nothing Then
-                            cmd1.Transaction = _dataAdapter.SelectCommand.Transaction
-                            _dataAdapter.SelectCommand = cmd1
-                        Else
-                            cmd1.Transaction = _Trnsaction
-                            _dataAdapter.SelectCommand = cmd1
-                        End If
+                        ' The pending transaction is taken from _Trnsaction whether or not the
+                        ' adapter had a SelectCommand before.
+                        cmd1.Transaction = _Trnsaction
+                        _dataAdapter.SelectCommand = cmd1
                     End If
                     ' When the connection is closed, Fill opens and closes it itself, and the
                     ' Excel branch relies on this. The CSV branch opens explicitly and so needs a
@@ -452,23 +446,23 @@ Public Class TcDbClass
             ' WorkDataSet must check for Nothing.
             Return False
         Finally
-            ' The connection of the type is closed here in every mode, AUTO included. Closing a
+            ' The connection of the type is closed here in NORMAL mode only. Closing a
             ' connection with a transaction still pending rolls that transaction back.
             Select Case type
                 Case FILETYPE.MDF
-                    If _connection.State = ConnectionState.Open Then
+                    If _connection.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connection.Close()
                     End If
                 Case FILETYPE.OLEDB_XLS
-                    If _connectionXls.State = ConnectionState.Open Then
+                    If _connectionXls.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionXls.Close()
                     End If
                 Case FILETYPE.OLEDB_CSV
-                    If _connectionCsv.State = ConnectionState.Open Then
+                    If _connectionCsv.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionCsv.Close()
                     End If
                 Case FILETYPE.SL3 'sl3
-                    If _connectionLite.State = ConnectionState.Open Then
+                    If _connectionLite.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionLite.Close()
                     End If
             End Select
@@ -502,14 +496,8 @@ Public Class TcDbClass
                         _dataAdapter.SelectCommand = cmd1
                         _connection.Open()
                     Else
-                        If _dataAdapter.SelectCommand IsNot Nothing Then
-                            cmd1.Transaction = _dataAdapter.SelectCommand.Transaction
-                            _dataAdapter.SelectCommand = cmd1
-
-                        Else
-                            cmd1.Transaction = _Trnsaction
-                            _dataAdapter.SelectCommand = cmd1
-                        End If
+                        cmd1.Transaction = _Trnsaction
+                        _dataAdapter.SelectCommand = cmd1
                     End If
                     _dataAdapter.Fill(_ds)
 
@@ -540,19 +528,19 @@ Public Class TcDbClass
         Finally
             Select Case type
                 Case FILETYPE.MDF
-                    If _connection.State = ConnectionState.Open Then
+                    If _connection.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connection.Close()
                     End If
                 Case FILETYPE.OLEDB_XLS
-                    If _connectionXls.State = ConnectionState.Open Then
+                    If _connectionXls.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionXls.Close()
                     End If
                 Case FILETYPE.OLEDB_CSV
-                    If _connectionCsv.State = ConnectionState.Open Then
+                    If _connectionCsv.State = ConnectionState.Open AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionCsv.Close()
                     End If
                 Case FILETYPE.SL3 'sl3
-                    If _connectionLite.State <> ConnectionState.Closed Then
+                    If _connectionLite.State <> ConnectionState.Closed AndAlso trnType = TRN_TYPE.NORMAL Then
                         _connectionLite.Close()
                     End If
             End Select
@@ -596,7 +584,7 @@ Public Class TcDbClass
         Dim sql As String
         Dim count As Integer = 0
 
-        sql = "SELECT " & fieldName & " FROM " & tableName
+        sql = "SELECT " & fieldName & " FROM " & tableName & " ORDER BY " & fieldName
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -629,11 +617,11 @@ Public Class TcDbClass
 
             ' Walks the ids in the order the SELECT returns them and stops at the first value
             ' above the running count; the result is the lowest free id only when rows arrive
-            ' ascending, and the SELECT has no ORDER BY. With 0,1,2,4 the count steps 0,1,2,3 and
+            ' ascending, which the ORDER BY in the SELECT ensures. With 0,1,2,4 the count steps 0,1,2,3 and
             ' "3" is returned at the 4. With 0,1,2 the loop runs out and "3" is returned. With 1,2
             ' the first row already exceeds 0 and "0" is returned. Duplicates still advance the
             ' count, so 0,0,1 gives "3". A NULL or non-numeric value makes CInt throw, which ends
-            ' in the Catch and a result of "0".
+            ' in the Catch and a result of "".
             If Not dsL Is Nothing AndAlso dsL.Tables(0).Rows.Count > 0 Then
                 For Each r As DataRow In dsL.Tables(0).Rows
                     If count >= CInt(r(0)) Then
@@ -680,9 +668,9 @@ Public Class TcDbClass
                     End If
             End Select
         End Try
-        ' Reached only through the Catch. The Integer 0 is converted to the String "0", so a
-        ' failed query reads the same as an empty table.
-        Return 0
+        ' Reached only through the Catch. A failed query returns "", as when the DataSet is
+        ' missing.
+        Return ""
     End Function
     ''' <summary>
     ''' ブランディングのためのTRN関数 Cloneすると紛らわしい
@@ -978,6 +966,7 @@ Public Class TcDbClass
                             _dataAdapter.Dispose()
                             _dataAdapter = New SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, _connection)
                             _comandBuilder = New SqlClient.SqlCommandBuilder(_dataAdapter)
+                            _dataAdapter.SelectCommand.Transaction = _Trnsaction
 
                             If _dataAdapter.InsertCommand IsNot Nothing Then
                                 _dataAdapter.InsertCommand.Transaction.Dispose()
@@ -997,9 +986,9 @@ Public Class TcDbClass
                         End If
                     Else
                         If tblName <> "" Then
-                            _dataAdapter.Dispose()
                             _dataAdapter = New SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, _connection)
                             _comandBuilder = New SqlClient.SqlCommandBuilder(_dataAdapter)
+                            _dataAdapter.SelectCommand.Transaction = _Trnsaction
                             _dataAdapter.InsertCommand = _comandBuilder.GetInsertCommand
                             _dataAdapter.DeleteCommand = _comandBuilder.GetDeleteCommand
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand
@@ -1061,7 +1050,6 @@ Public Class TcDbClass
                         End If
                     Else
                         If tblName <> "" Then
-                            _dataAdapterLite.Dispose()
                             _dataAdapterLite = New SQLiteDataAdapter("SELECT * FROM " & tblName, _connectionLite)
                             _comandBuilderLite = New SQLiteCommandBuilder(_dataAdapterLite)
                             _dataAdapterLite.InsertCommand = _comandBuilderLite.GetInsertCommand
@@ -1099,6 +1087,7 @@ Public Class TcDbClass
         ' Same steps as DoBeginTransaction, but the transaction stays only in the field for the
         ' type. It is then used by DoSelectData in AUTO mode, UpdateDataAuto and
         ' DoEndTransactionAuto. True is returned also when there were no adapter commands to bind.
+        Dim opened As Boolean = False
         Try
 
             Select Case type
@@ -1106,6 +1095,7 @@ Public Class TcDbClass
 
                     If _connection.State <> ConnectionState.Open Then
                         _connection.Open()
+                        opened = True
                     End If
 
                     _Trnsaction = _connection.BeginTransaction()
@@ -1115,6 +1105,7 @@ Public Class TcDbClass
                             _dataAdapter.Dispose()
                             _dataAdapter = New SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, _connection)
                             _comandBuilder = New SqlClient.SqlCommandBuilder(_dataAdapter)
+                            _dataAdapter.SelectCommand.Transaction = _Trnsaction
 
                             If _dataAdapter.InsertCommand IsNot Nothing Then
                                 _dataAdapter.InsertCommand.Transaction.Dispose()
@@ -1131,9 +1122,9 @@ Public Class TcDbClass
                         End If
                     Else
                         If tblName <> "" Then
-                            _dataAdapter.Dispose()
                             _dataAdapter = New SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, _connection)
                             _comandBuilder = New SqlClient.SqlCommandBuilder(_dataAdapter)
+                            _dataAdapter.SelectCommand.Transaction = _Trnsaction
                             _dataAdapter.InsertCommand = _comandBuilder.GetInsertCommand
                             _dataAdapter.DeleteCommand = _comandBuilder.GetDeleteCommand
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand
@@ -1163,6 +1154,7 @@ Public Class TcDbClass
                 Case FILETYPE.SL3 'sl3
                     If _connectionLite.State <> ConnectionState.Open Then
                         _connectionLite.Open()
+                        opened = True
                     End If
 
                     _TrnsactionLite = _connectionLite.BeginTransaction()
@@ -1189,7 +1181,6 @@ Public Class TcDbClass
                         End If
                     Else
                         If tblName <> "" Then
-                            _dataAdapterLite.Dispose()
                             _dataAdapterLite = New SQLiteDataAdapter("SELECT * FROM " & tblName, _connectionLite)
                             _comandBuilderLite = New SQLiteCommandBuilder(_dataAdapterLite)
                             _dataAdapterLite.InsertCommand = _comandBuilderLite.GetInsertCommand
@@ -1210,8 +1201,15 @@ Public Class TcDbClass
 
         Catch ex As Exception
 
-            ' On failure only the Excel and CSV connections are closed; an SQL Server or SQLite
-            ' connection opened above stays open.
+            ' On failure the Excel and CSV connections are closed, and so is the SQL Server or
+            ' SQLite connection of the type when this call opened it, which rolls back the
+            ' transaction begun above.
+            If opened AndAlso type = FILETYPE.MDF AndAlso _connection.State = ConnectionState.Open Then
+                _connection.Close()
+            End If
+            If opened AndAlso type = FILETYPE.SL3 AndAlso _connectionLite.State = ConnectionState.Open Then
+                _connectionLite.Close()
+            End If
             If _connectionCsv IsNot Nothing AndAlso _connectionCsv.State = ConnectionState.Open Then
                 _connectionCsv.Close()
             End If
@@ -1379,18 +1377,6 @@ Public Class TcDbClass
         Finally
             Select Case type
                 'DataView 運用ならDispose else はNG
-                Case FILETYPE.MDF
-                    If _connection.State <> ConnectionState.Closed Then
-                        _connection.Close()
-                    End If
-                Case FILETYPE.OLEDB_XLS
-                    If _connectionXls.State <> ConnectionState.Closed Then
-                        _connectionXls.Close()
-                    End If
-                Case FILETYPE.OLEDB_CSV
-                    If _connectionCsv.State <> ConnectionState.Closed Then
-                        _connectionCsv.Close()
-                    End If
                 Case FILETYPE.SL3 'sl3
                     If _connectionLite.State <> ConnectionState.Closed Then
                         _connectionLite.Close()
