@@ -675,7 +675,10 @@ Public Class C_Timer
             Return True
 
         Catch ex As Exception
-
+            Try
+                pDbm.Tcd.EndTransactionSL3(False)
+            Catch
+            End Try
             Return False
 
         End Try
