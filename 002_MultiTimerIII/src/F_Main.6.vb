@@ -105,8 +105,8 @@ Partial Public Class F_Main
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
         Try
             ' Relative paths resolve against the current working directory, not the exe folder.
-            ' The text file is opened without a check that it exists, and StartProc hides any
-            ' failure.
+            ' The text file is opened without a check that it exists, and StartProc passes a
+            ' failure on to this handler.
             If File.Exists("Docs\Help.html") Then
                 StartProc("Docs\Help.html")
             Else
@@ -123,6 +123,7 @@ Partial Public Class F_Main
             ' be Nothing when no new process is started.
             main_proc = Process.Start(path)
         Catch ex As Exception
+            Throw
         Finally
             ' Disposing only releases the process handle; the opened application keeps running.
             If main_proc IsNot Nothing Then main_proc.Dispose()
