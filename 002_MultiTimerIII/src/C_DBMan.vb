@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Database manager of PmtIII_001.sl3, shared by the manager and the timer. Every Get/Select member
 ''' leaves its result in Tcd.WorkDataSet.Tables(0), and callers read it by column index.
-''' Members only the manager calls are in C_DBMan.2.vb.
+''' Members only the manager calls are in C_DBMan.Manager.vb.
 ''' </summary>
 Partial Public Class C_DBMan
     Private pTcd As TcDbClass
