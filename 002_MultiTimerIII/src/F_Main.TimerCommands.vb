@@ -158,9 +158,7 @@ Partial Public Class F_Main
             _pauseAudit = True
             Dim t_haveCheck = HaveChekedCell()
             For Each r As DataGridViewRow In dgvList.Rows
-                Dim t_id_s As String
-                t_id_s = CType(r.Cells(0).Value, Integer).ToString
-                Dim c_timer As New C_Timer(_dbm, CType(t_id_s, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
+                Dim c_timer As New C_Timer(_dbm, CType(r.Cells(0).Value, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
                 '注目のタイマか判定
                 If rdoWakeAll.Checked = True Then
                     If Not t_haveCheck Then
@@ -260,11 +258,7 @@ Partial Public Class F_Main
             ' With checked rows and the all option, it also removes the timer from the database.
             If _ChekCount = 0 Then
                 For Each r As DataGridViewRow In dgvList.Rows
-                    Dim t_id As Integer
-                    t_id = CType(r.Cells(0).Value, Integer)
-                    Dim t_id_s As String
-                    t_id_s = t_id.ToString
-                    Dim c_timer As New C_Timer(_dbm, CType(t_id_s, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
+                    Dim c_timer As New C_Timer(_dbm, CType(r.Cells(0).Value, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
                     '全てか注目のタイマか判定
                     'タイマがRUN中の場合処理をすると危険なため
                     '全てかつ実行中以外のタイマの処理以外は拒否
@@ -286,11 +280,7 @@ Partial Public Class F_Main
                     ' Column 29 is the check column. Elsewhere it is read as the last cell of the
                     ' row, so it has to stay the last column for both to agree.
                     If CBool(r.Cells(29).Value) Then
-                        Dim t_id As Integer
-                        t_id = CType(r.Cells(0).Value, Integer)
-                        Dim t_id_s As String
-                        t_id_s = t_id.ToString
-                        Dim c_timer As New C_Timer(_dbm, CType(t_id_s, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
+                        Dim c_timer As New C_Timer(_dbm, CType(r.Cells(0).Value, Integer), New Point(Me.Location.X + Me.Width, Me.Location.Y))
                         If rdoSTSPAll.Checked = True Then
                             'タイマの処理メッセージを送る
                             C_ProcMessage.Delete(c_timer)
