@@ -128,7 +128,7 @@ Public Class C_ProcMessage
                 ' When no window exists, the program is launched with the timer Id, not ProcId.
                 ' Disposing p afterwards only releases the handle and leaves the launched process
                 ' running.
-                p = System.Diagnostics.Process.Start("MT_III.exe", tmr.Id.ToString())
+                p = System.Diagnostics.Process.Start(MTIII_PATH, tmr.Id.ToString())
             End If
 
         Catch ex As Exception
@@ -148,7 +148,7 @@ Public Class C_ProcMessage
                 If h = 0 Then
                     ' The extra "RS" argument asks a fresh process to start the timer. A window
                     ' that is already running receives "STSP" instead.
-                    p = System.Diagnostics.Process.Start("MT_III.exe", tmr.Id.ToString() & " RS")
+                    p = System.Diagnostics.Process.Start(MTIII_PATH, tmr.Id.ToString() & " RS")
                 Else
                     Dim len = System.Text.Encoding.Default.GetBytes("STSP").Length
 

@@ -187,7 +187,7 @@ Partial Public Class F_Main
                     nudInputTime.Value -= 3600
                 End If
             Else
-                If nudInputTime.Value + 3600 <= 365 * 24 * 3600 Then
+                If nudInputTime.Value + 3600 <= MAXINPUTTIMESEC Then
                     nudInputTime.Value += 3600
                 End If
             End If
@@ -214,11 +214,11 @@ Partial Public Class F_Main
                 End If
             Else
                 If My.Computer.Keyboard.CtrlKeyDown Then
-                    If nudInputTime.Value + 600 <= 365 * 24 * 3600 Then
+                    If nudInputTime.Value + 600 <= MAXINPUTTIMESEC Then
                         nudInputTime.Value += 600
                     End If
                 Else
-                    If nudInputTime.Value + 60 <= 365 * 24 * 3600 Then
+                    If nudInputTime.Value + 60 <= MAXINPUTTIMESEC Then
                         nudInputTime.Value += 60
                     End If
                 End If
@@ -666,12 +666,12 @@ Partial Public Class F_Main
 
     Private Sub gbxMain_DoubleClik(sender As Object, e As EventArgs) Handles gbxMain.DoubleClick
         ' A double-click toggles between the compact 191×88 size and the 234×139 size.
-        If Me.Width < 234 Then
-            Me.Width = 234
-            Me.Height = 139
+        If Me.Width < DEFWINDOWSIZE_X Then
+            Me.Width = DEFWINDOWSIZE_X
+            Me.Height = DEFWINDOWSIZE_Y
         Else
-            Width = 191
-            Me.Height = 88
+            Width = DISPLAYWINDOWSIZE_X
+            Me.Height = DISPLAYWINDOWSIZE_Y
         End If
 
     End Sub
@@ -681,8 +681,8 @@ Partial Public Class F_Main
             ' Playback is stopped before the alarm area is collapsed.
             btnStopPlay.PerformClick()
 
-            Me.Width = 417
-            Me.Height = 139
+            Me.Width = ExCFGWINDOWSIZE_X
+            Me.Height = ExCFGWINDOWSIZE_Y
 
         Catch ex As Exception
 
@@ -691,8 +691,8 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub btnCloseConfig_Click(sender As Object, e As EventArgs) Handles btnCloseConfig.Click
-        Me.Width = 234
-        Me.Height = 139
+        Me.Width = DEFWINDOWSIZE_X
+        Me.Height = DEFWINDOWSIZE_Y
     End Sub
 
     Private Sub btnHelpF1_Click(sender As Object, e As EventArgs) Handles btnHelpF1.Click

@@ -39,10 +39,10 @@ Partial Public Class F_Main
             ' Either dimension matching the extended settings width (417) or the alarm pane height
             ' (277) counts as "open", so this click collapses to the 234x139 lap view. Any other
             ' size opens the extended settings.
-            If Me.Width = 417 Or Me.Height = 277 Then
+            If Me.Width = ExCFGWINDOWSIZE_X Or Me.Height = ExALMWINDOWSIZE_Y Then
                 'ラップログモードに変更
-                Me.Width = 234
-                Me.Height = 139
+                Me.Width = DEFWINDOWSIZE_X
+                Me.Height = DEFWINDOWSIZE_Y
                 '表示地点の変更
                 gbxLap.Visible = True
                 gbxConfig.Visible = False
@@ -95,8 +95,8 @@ Partial Public Class F_Main
 
                 End If
                 '表示地点の変更
-                Me.Width = 417
-                Me.Height = 139
+                Me.Width = ExCFGWINDOWSIZE_X
+                Me.Height = ExCFGWINDOWSIZE_Y
             End If
 
         Catch exp As Exception
@@ -189,10 +189,10 @@ Partial Public Class F_Main
 
         Try
             '表示地点の変更
-            Me.Width = 234
+            Me.Width = DEFWINDOWSIZE_X
             ' A height of 139 means the alarm pane is closed, so this click opens it. Otherwise it
             ' closes the pane and stops preview sound.
-            If Me.Height = 139 Then
+            If Me.Height = DEFWINDOWSIZE_Y Then
                 If _soundCtrl Is Nothing Then
                     ' The sound controller is created on first use. Later handlers assume it
                     ' exists.
@@ -263,8 +263,8 @@ Partial Public Class F_Main
                 txtSoundFile.Text = _Timer.AlarmPath
                 _soundCtrl.AudioPath = _Timer.AlarmPath
                 ' 234x277 is the alarm pane layout that the Height test above checks for.
-                Me.Width = 234
-                Me.Height = 277
+                Me.Width = ExALMWINDOWSIZE_X
+                Me.Height = ExALMWINDOWSIZE_Y
             Else
                 ' Each idle object triggers a stop. A Nothing worker or stopwatch adds no stop.
                 If Not bwtSW Is Nothing Then
@@ -285,7 +285,7 @@ Partial Public Class F_Main
                         _soundCtrl.CancelAllVoice()
                     End If
                 End If
-                Me.Height = 139
+                Me.Height = DEFWINDOWSIZE_Y
             End If
 
         Catch exp As Exception
@@ -425,8 +425,8 @@ Partial Public Class F_Main
             End If
 
             ' Returns to the extended settings layout that btnConfigSetting opens.
-            Me.Width = 417
-            Me.Height = 139
+            Me.Width = ExCFGWINDOWSIZE_X
+            Me.Height = ExCFGWINDOWSIZE_Y
 
             gbxConfig.Visible = True
 
@@ -452,8 +452,8 @@ Partial Public Class F_Main
             End If
 
             ' Back to the compact lap view. This size is persisted by F_Main_SizeChanged.
-            Me.Width = 234
-            Me.Height = 139
+            Me.Width = DEFWINDOWSIZE_X
+            Me.Height = DEFWINDOWSIZE_Y
 
             'Voice有効の場合、対象タイマに読み上げコマンドを設定する
             SetVoiceCommand()
@@ -461,7 +461,7 @@ Partial Public Class F_Main
             gbxLap.Visible = True
             gbxConfig.Visible = False
 
-            gbxLap.Location = New Point(233, 1)
+            gbxLap.Location = New Point(DEFLAPLOCATION_X, DEFLAPLOCATION_Y)
 
 
         Catch exp As Exception
@@ -831,8 +831,8 @@ Partial Public Class F_Main
         Try
             ' Only the two compact sizes, 234x139 and 191x88, are persisted. The 417-wide and
             ' 277-high layouts are temporary views and must not overwrite the stored size.
-            If (Me.Width = 234 And Me.Height = 139) Or
-                        (Me.Width = 191 And Me.Height = 88) Then
+            If (Me.Width = DEFWINDOWSIZE_X And Me.Height = DEFWINDOWSIZE_Y) Or
+                        (Me.Width = DISPLAYWINDOWSIZE_X And Me.Height = DISPLAYWINDOWSIZE_Y) Then
                 '通常モードならばサイズを記憶
                 If Not _Timer Is Nothing Then
                     _Timer.Width = Me.Width
@@ -857,7 +857,7 @@ Partial Public Class F_Main
 
         Try
             ' Only the width changes. Height is kept, so the layout returns to the compact width.
-            Me.Width = 234
+            Me.Width = DEFWINDOWSIZE_X
 
         Catch exp As Exception
         End Try

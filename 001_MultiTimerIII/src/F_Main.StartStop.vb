@@ -205,8 +205,8 @@ Partial Public Class F_Main
                                 lbxLapList.SelectedIndex = -1
                                 SetLapValAvgStk()
                             End If
-                            Me.Width = 417
-                            Me.Height = 139
+                            Me.Width = ExLAPWINDOWSIZE_X
+                            Me.Height = ExLAPWINDOWSIZE_Y
                             gbxLap.Visible = True
                             gbxConfig.Visible = False
                         End If
@@ -242,8 +242,8 @@ Partial Public Class F_Main
                         lblDisplayTime.Text = TimeSpan2StringHMS(_lapman.GetStkLapTimespan)
                         lblDisplayMsec.Text = TimeSpan2StringF(_lapman.GetStkLapTimespan)
 
-                        Me.Width = 417
-                        Me.Height = 139
+                        Me.Width = ExLAPWINDOWSIZE_X
+                        Me.Height = ExLAPWINDOWSIZE_Y
                         gbxLap.Visible = True
                         gbxConfig.Visible = False
 
@@ -474,9 +474,9 @@ Partial Public Class F_Main
 
                         ' The lap group sits at x 233, just past the 234-wide compact window, so
                         ' it stays out of view until the form is widened to 417.
-                        gbxLap.Location = New Point(233, 1)
-                        Me.Width = 234
-                        Me.Height = 139
+                        gbxLap.Location = New Point(DEFLAPLOCATION_X, DEFLAPLOCATION_Y)
+                        Me.Width = DEFWINDOWSIZE_X
+                        Me.Height = DEFWINDOWSIZE_Y
 
                         _Timer.StatusId = _Status.GetInnerStatus2DB(_Status.RunningStatus)
                         _dbm.UpdateTimerStart(_Timer)
@@ -647,12 +647,12 @@ Partial Public Class F_Main
                         If lbxLapList.Items.Count > 0 Then
                             ' With laps present, each IDLE press toggles the form between compact
                             ' (234) and lap-list (417) width.
-                            If Me.Width = 234 Then
-                                Me.Width = 417
-                                Me.Height = 139
+                            If Me.Width = DEFWINDOWSIZE_X Then
+                                Me.Width = ExLAPWINDOWSIZE_X
+                                Me.Height = ExLAPWINDOWSIZE_Y
                             Else
-                                Me.Width = 234
-                                Me.Height = 139
+                                Me.Width = DEFWINDOWSIZE_X
+                                Me.Height = DEFWINDOWSIZE_Y
                             End If
                         End If
 
@@ -695,8 +695,8 @@ Partial Public Class F_Main
 
                         SetLapValAvgStk() ' disp_stk_val
 
-                        Me.Width = 417
-                        Me.Height = 139
+                        Me.Width = ExLAPWINDOWSIZE_X
+                        Me.Height = ExLAPWINDOWSIZE_Y
 
                     Case CStatus.StatusValue.WAIT '
 
@@ -727,8 +727,8 @@ Partial Public Class F_Main
                         'ラップタブグループの表示指令挿入
                         SetLapValAvgStk() ' disp_stk_val 
 
-                        Me.Width = 417
-                        Me.Height = 139
+                        Me.Width = ExLAPWINDOWSIZE_X
+                        Me.Height = ExLAPWINDOWSIZE_Y
 
                     Case Else
 

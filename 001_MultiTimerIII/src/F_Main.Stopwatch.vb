@@ -380,14 +380,14 @@ Partial Public Class F_Main
 
             ' Any stored width other than 234 is replaced, so the window always opens at 234 x
             ' 139.
-            If _Timer.Width <> 234 Then
-                Me.Width = 234
+            If _Timer.Width <> DEFWINDOWSIZE_X Then
+                Me.Width = DEFWINDOWSIZE_X
             Else
                 Me.Width = _Timer.Width
             End If
 
-            If _Timer.Height <> 139 Then
-                Me.Height = 139
+            If _Timer.Height <> DEFWINDOWSIZE_Y Then
+                Me.Height = DEFWINDOWSIZE_Y
             Else
                 Me.Height = _Timer.Height
             End If
@@ -573,8 +573,8 @@ Partial Public Class F_Main
             _soundCtrl.StopAudio()
             _soundCtrl.CancelAllVoice()
 
-            Me.Width = 234
-            Me.Height = 139
+            Me.Width = DEFWINDOWSIZE_X
+            Me.Height = DEFWINDOWSIZE_Y
 
             If _Timer.TimerTypeId = F_Main.TimerType.SW Then
                 ' A busy worker is cancelled, and the start/stop button is clicked so the

@@ -141,8 +141,8 @@ Partial Public Class F_Main
                         _IsSystemKill = False
                         ' 234 x 139 is the full layout. CVIEW toggles between this size and 191 x
                         ' 88.
-                        Me.Width = 234
-                        Me.Height = 139
+                        Me.Width = DEFWINDOWSIZE_X
+                        Me.Height = DEFWINDOWSIZE_Y
                         gbxConfig.Visible = True
                         btnDropMe.PerformClick()
                     Case "OPEN" 'OPENメッセージ受信
@@ -185,12 +185,12 @@ Partial Public Class F_Main
                     Case "CVIEW"
                         ' Only an exact width of 234 counts as the full layout. Any other width
                         ' switches back to 234 x 139.
-                        If Me.Width = 234 Then
-                            Me.Width = 191
-                            Me.Height = 88
+                        If Me.Width = DEFWINDOWSIZE_X Then
+                            Me.Width = DISPLAYWINDOWSIZE_X
+                            Me.Height = DISPLAYWINDOWSIZE_Y
                         Else
-                            Me.Width = 234
-                            Me.Height = 139
+                            Me.Width = DEFWINDOWSIZE_X
+                            Me.Height = DEFWINDOWSIZE_Y
                         End If
                     Case "STSP"
                         ' For timer type 2 in timeout status, an extra click is sent first. In
