@@ -430,7 +430,7 @@ Partial Public Class F_ViewLap
 
 #Region "コントロール（グラフ表示部）"
 
-    Private Sub vbxOtherTimer_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimer.CheckedChanged
+    Private Sub cbxOtherTimer_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimer.CheckedChanged
         Try
             '平均値
             If cbxOtherTimer.Checked Then cbxInComAvg.Checked = False
@@ -463,7 +463,7 @@ Partial Public Class F_ViewLap
 
     End Sub
 
-    Private Sub cbxOtheTimerTotal_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimerTotal.CheckedChanged
+    Private Sub cbxOtherTimerTotal_CheckedChanged(sender As Object, e As EventArgs) Handles cbxOtherTimerTotal.CheckedChanged
         Try
             '平均
             If cbxOtherTimerTotal.Checked Then cbxIsComTotalLap.Checked = False
