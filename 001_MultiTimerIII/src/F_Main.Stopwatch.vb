@@ -13,8 +13,6 @@ Partial Public Class F_Main
     Private Sub bwtSW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwtSW.DoWork
         Try
             Dim loopCount As Integer = 0
-            Dim pollSW As Stopwatch = Stopwatch.StartNew()
-            Dim nextAlarmMs As Long = 1000
             _wts = New TimeSpan(0)
 
             _Is1stInterval = True
@@ -25,6 +23,8 @@ Partial Public Class F_Main
                 ' first pass. After that it updates every 50 passes (about 50 ms) and plays
                 ' the alarm check once every second of elapsed time.
                 loopCount = 1000
+                Dim pollSW As Stopwatch = Stopwatch.StartNew()
+                Dim nextAlarmMs As Long = 1000
                 While True
                     If bwtSW.CancellationPending Then
                         ' 89 redraws the last _wts on cancel, so the display freezes on the
