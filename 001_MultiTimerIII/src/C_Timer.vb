@@ -109,7 +109,7 @@ Public Class C_Timer
 
     ''' <summary>
     ''' Creates a timer that counts down to a date and time given as digits. The parsing rules are
-    ''' in initializeCDP.
+    ''' in initializeCDP; digits it can't read are passed on to the caller.
     ''' </summary>
     Sub New(ByVal dbm As C_DBMan, ByVal pt As Point, ByVal val As String)
         Try
@@ -132,15 +132,15 @@ Public Class C_Timer
             End If
 
         Catch ex As Exception
-
+            Throw ex
         End Try
 
     End Sub
 
 
     ''' <summary>
-    ''' Loads an existing timer by id. Unlike the creating constructors, a missing row or a
-    ''' conversion error is passed on to the caller.
+    ''' Loads an existing timer by id. Unlike the count-up and count-down constructors, a missing
+    ''' row or a conversion error is passed on to the caller.
     ''' </summary>
     Sub New(ByVal dbm As C_DBMan, ByVal id As Integer, ByVal pt As Point)
         Try
@@ -267,7 +267,7 @@ Public Class C_Timer
         Select Case timevalue.Length
             Case 2
                 ' CInt and the Date constructor throw on non-digits or out-of-range parts. The
-                ' calling constructor swallows that exception.
+                ' calling constructor passes that exception on.
                 cv = New Date(td1.Year, td1.Month, td1.Day, CInt(timevalue), 0, 0)
             Case 4
                 cv = New Date(td1.Year, td1.Month, td1.Day, CInt(timevalue.Substring(0, 2)), CInt(timevalue.Substring(2, 2)), 0)

@@ -59,6 +59,7 @@ Public Class TimerJobTests
             Assert.Null(Row(8))
             Dim passed As New C_Timer(dbm, New Point(), Now.ToString("HHmm"))            ' a time already passed today: tomorrow
             Assert.InRange(passed.CountValue, 86000D, 86400D)
+            Assert.ThrowsAny(Of ArgumentException)(Function() New C_Timer(dbm, New Point(), "2599")) ' no hour 25: the start fails
         Finally
             ps.ForEach(Sub(p) If Not p.HasExited Then p.Kill())
         End Try
