@@ -85,11 +85,6 @@ Public Class C_LAPManage
             Me.pLapTimeSpan = New TimeSpan
             Me.pLapStartTime = New DateTime
             Me.pLapLogList = New List(Of CLapViewItem)
-
-            ' The list starts with one empty item, so GetLapCount returns 1 before any lap and the
-            ' average divides by a count that includes it. ClrLap removes it. Example: laps of 10
-            ' s and 20 s average 10 s with the item, but 15 s after a clear.
-            Me.pLapLogList.Add(New CLapViewItem())
             Me._LapSumTimeSpan = New TimeSpan(0)
 
         Catch ex As Exception
